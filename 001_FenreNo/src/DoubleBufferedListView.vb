@@ -1,0 +1,3 @@
+Partial Class DoubleBufferedListView
+
+End Class

@@ -1,0 +1,12 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class DoubleBufferedTreeView
+    Inherits System.Windows.Forms.TreeView
+#Region "Windows Form Designer generated code "
+
+	Public Sub New()
+		MyBase.New()
+        Me.SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer, True)
+	End Sub
+
+#End Region 
+
+End Class

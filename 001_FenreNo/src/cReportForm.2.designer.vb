@@ -1,0 +1,67 @@
+Partial Class cReportForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents Menu_PopUp_CopyJobId As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents Menu_Show_Profiles As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents Menu_Show_Settings As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents Menu_Goto_BlackList As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents MenuOptions As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents Menu_Readme As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents Menu_ShowInfo As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents Menu_ToolbarStyle As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents Menu_Help As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents MainMenu1 As System.Windows.Forms.MenuStrip
+    Public WithEvents UsePBlackList As System.Windows.Forms.CheckBox
+    Public WithEvents UseBlackList As System.Windows.Forms.CheckBox
+    Public WithEvents JobStateInt As System.Windows.Forms.TextBox
+    Public WithEvents TotalCount As System.Windows.Forms.TextBox
+    Public WithEvents JobCSID As System.Windows.Forms.TextBox
+    Public WithEvents TiffFileSize As System.Windows.Forms.TextBox
+    Public WithEvents TimeLastValidated As System.Windows.Forms.TextBox
+    Public WithEvents ReportFileName As System.Windows.Forms.TextBox
+    Public WithEvents TiffFileName As System.Windows.Forms.TextBox
+    Public WithEvents JobId As System.Windows.Forms.TextBox
+    Public WithEvents Frame1 As System.Windows.Forms.Panel
+
+    Public WithEvents SB_StatusText As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents SB_Selected As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents SB_3 As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents SB_BlackList As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents SB_JobPrio As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents SB_PageCount As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents SB_Resolution As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents SB_Profile As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents StatusBar As System.Windows.Forms.StatusStrip
+    Public WithEvents ToolbarImages As System.Windows.Forms.ImageList
+    Public WithEvents Incomplete As System.Windows.Forms.TextBox
+    Public WithEvents _SuccessBox_4 As System.Windows.Forms.TextBox
+    Public WithEvents _SuccessBox_3 As System.Windows.Forms.TextBox
+    Public WithEvents _SuccessBox_2 As System.Windows.Forms.TextBox
+    Public WithEvents _SuccessBox_1 As System.Windows.Forms.TextBox
+    Public WithEvents _SuccessBox_0 As System.Windows.Forms.TextBox
+    Public WithEvents JobState As System.Windows.Forms.TextBox
+    Public WithEvents RF_CH_FaxNumber As System.Windows.Forms.ColumnHeader
+    Public WithEvents RF_CH_NumberComment As System.Windows.Forms.ColumnHeader
+    Public WithEvents RF_CH_Date As System.Windows.Forms.ColumnHeader
+    Public WithEvents RF_CH_Time As System.Windows.Forms.ColumnHeader
+    Public WithEvents RF_CH_Duration As System.Windows.Forms.ColumnHeader
+    Public WithEvents RF_CH_State As System.Windows.Forms.ColumnHeader
+    Public WithEvents RF_CH_CSID As System.Windows.Forms.ColumnHeader
+    Public WithEvents RF_CH_Billing As System.Windows.Forms.ColumnHeader
+    Public WithEvents RF_CH_notOK As System.Windows.Forms.ColumnHeader
+    Public WithEvents FinalReport As System.Windows.Forms.ListView
+    Public WithEvents Label12 As System.Windows.Forms.Label
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents ReportFrame As System.Windows.Forms.Panel
+    Public WithEvents BillingCode As System.Windows.Forms.TextBox
+    Public WithEvents TimeCompleted As System.Windows.Forms.TextBox
+    Public WithEvents Comment As System.Windows.Forms.TextBox
+    Public WithEvents TimePosted As System.Windows.Forms.TextBox
+    Public WithEvents TimeScheduled As System.Windows.Forms.TextBox
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents Label11 As System.Windows.Forms.Label
+    Public WithEvents Label13 As System.Windows.Forms.Label
+    Public WithEvents Label6 As System.Windows.Forms.Label
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents JobFrame As System.Windows.Forms.Panel
+End Class

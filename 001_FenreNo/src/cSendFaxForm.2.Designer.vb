@@ -1,0 +1,39 @@
+Partial Class cSendFaxForm
+    Inherits System.Windows.Forms.Form
+    Public WithEvents Toolbar As System.Windows.Forms.ToolStrip
+    Public WithEvents UseFrontPage As System.Windows.Forms.CheckBox
+    Public WithEvents BillingCode As System.Windows.Forms.ComboBox
+    Public WithEvents OnHold As System.Windows.Forms.CheckBox
+    Public WithEvents Express As System.Windows.Forms.CheckBox
+    Public WithEvents RateCombo As System.Windows.Forms.ComboBox
+    Public WithEvents JobComment As System.Windows.Forms.TextBox
+    Public WithEvents Label6 As System.Windows.Forms.Label
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents SendFrame As System.Windows.Forms.Panel
+    Public WithEvents RecipientMarked As System.Windows.Forms.TextBox
+    Public WithEvents DropAllRecipients As System.Windows.Forms.Button
+    Public WithEvents DropRecipient As System.Windows.Forms.Button
+    Public WithEvents SaveRecipientList As System.Windows.Forms.Button
+    Public WithEvents _RecipientList_ColumnHeader_1 As System.Windows.Forms.ColumnHeader
+    Public WithEvents _RecipientList_ColumnHeader_2 As System.Windows.Forms.ColumnHeader
+    Public WithEvents RecipientList As System.Windows.Forms.ListView
+    Public WithEvents _RecipientListShaddow_ColumnHeader_1 As System.Windows.Forms.ColumnHeader
+    Public WithEvents _RecipientListShaddow_ColumnHeader_2 As System.Windows.Forms.ColumnHeader
+    Public WithEvents RecipientListShaddow As System.Windows.Forms.ListView
+    Public WithEvents RecipientInfo As System.Windows.Forms.Label
+    Public WithEvents RecipientLabel As System.Windows.Forms.Label
+    Public WithEvents RecipientsFrame As System.Windows.Forms.GroupBox
+    Public WithEvents AddManual As System.Windows.Forms.Button
+    Public WithEvents CallNumberComment As System.Windows.Forms.TextBox
+    Public WithEvents CallNumber As System.Windows.Forms.TextBox
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents ManualFrame As System.Windows.Forms.GroupBox
+    Public WithEvents DeleteTiffFile As Microsoft.VisualBasic.Compatibility.VB6.CheckBoxArray
+    Public WithEvents Menu_FaxPageInsert As Microsoft.VisualBasic.Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents Menu_PopUp_Profiles As Microsoft.VisualBasic.Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents Menu_PopUp_Resolution_Change2Low As Microsoft.VisualBasic.Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents PictureBlacklist As Microsoft.VisualBasic.Compatibility.VB6.PictureBoxArray
+    Public WithEvents TiffFileName As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+End Class
