@@ -7,6 +7,12 @@ Module Import
 
 
     Public EndApplicationAsap As Integer
+    Public Enum eEndApplicationAsap
+        [False] = 0
+        ShowCancelAlert = 1
+    End Enum
+    Public Const SW_SHOWNORMAL As Integer = 1
+    Public Const vbRightButton As Short = 2
 
     ''' <summary>
     ''' szPathName is Nothing until Initialize runs, so call Initialize before using the structure.

@@ -180,7 +180,7 @@ Module Localized
 ' This is reached only when reading the culture fails, and German is used in that case.
 Err_Proc:
         lang_code = LANG_DE_Code
-        Trace.WriteLine("getDefaultLangCode=" & lang_code)
+        Diagnostics.Trace.WriteLine("getDefaultLangCode=" & lang_code)
         Return lang_code
     End Function
 
@@ -200,7 +200,7 @@ Err_Proc:
             Case Else
                 lang_code = LANG_DE_Code
         End Select
-        Trace.WriteLine("getLANG_Code_by_CultureCode=" & lang_code)
+        Diagnostics.Trace.WriteLine("getLANG_Code_by_CultureCode=" & lang_code)
         Return lang_code
     End Function
 
@@ -233,7 +233,7 @@ Err_Proc:
             UserLang = String.Empty
         End If
 
-        Trace.WriteLine("getStoredLangCode=" & UserLang)
+        Diagnostics.Trace.WriteLine("getStoredLangCode=" & UserLang)
         Return UserLang
     End Function
 
@@ -245,13 +245,13 @@ Err_Proc:
         Else
             getCurrentLangCode = currentLangCode
         End If
-        Trace.WriteLine("getCurrentLangCode=" & getCurrentLangCode)
+        Diagnostics.Trace.WriteLine("getCurrentLangCode=" & getCurrentLangCode)
     End Function
 
     Function getCurrentLangName() As String
         'getCurrentLangCode   getLANG_Name
         getCurrentLangName = getLANG_Name(getCurrentLangCode())
-        Trace.WriteLine("getCurrentLangName=" & getCurrentLangName)
+        Diagnostics.Trace.WriteLine("getCurrentLangName=" & getCurrentLangName)
     End Function
 
     Function getRecourceString(iKey As String) As String
@@ -265,7 +265,7 @@ Err_Proc:
 ' returned as such.
 Err_Proc:
         getRecourceString = ReturnValue
-        Trace.WriteLine(String.Format("getRecourceString({0})={1}", iKey, getRecourceString))
+        Diagnostics.Trace.WriteLine(String.Format("getRecourceString({0})={1}", iKey, getRecourceString))
     End Function
 
     Sub setCurrentLangCode(iLangCode As String)
@@ -318,7 +318,7 @@ Err_Proc:
             Case Else
                 getCultureCode = LANG_DE_CultureCode
         End Select
-        Trace.WriteLine(String.Format("getCultureCode({0})={1}", iLangCode, getCultureCode))
+        Diagnostics.Trace.WriteLine(String.Format("getCultureCode({0})={1}", iLangCode, getCultureCode))
 
     End Function
 
@@ -346,7 +346,7 @@ Err_Proc:
             Case Else
                 getLANG_Code = LANG_DE_Code
         End Select
-        Trace.WriteLine(String.Format("getLANG_Code({0})={1}", iLangName, getLANG_Code))
+        Diagnostics.Trace.WriteLine(String.Format("getLANG_Code({0})={1}", iLangName, getLANG_Code))
 
     End Function
 
@@ -366,7 +366,7 @@ Err_Proc:
             Case Else
                 getLANG_Name = LANG_DE_Name
         End Select
-        Trace.WriteLine(String.Format("getLANG_Name({0})={1}", iLangCode, getLANG_Name))
+        Diagnostics.Trace.WriteLine(String.Format("getLANG_Name({0})={1}", iLangCode, getLANG_Name))
     End Function
 
     Function GetUserPrimaryLocale() As String
@@ -412,7 +412,7 @@ Err_Proc:
         ' and "" is returned.
         Temp = cGetLocalized(Key)
         If IsNothing(Temp) OrElse Temp = 0 Then
-            Trace.WriteLine(String.Format("Error while retrieving translation for '{0}'", Key))
+            Diagnostics.Trace.WriteLine(String.Format("Error while retrieving translation for '{0}'", Key))
             Return String.Empty
         End If
         GetLocalized = cStr2bStr(Temp)
@@ -423,7 +423,7 @@ Err_Proc:
         If Arg2 <> "%2" Then GetLocalized = Replace(GetLocalized, "%2", Arg2)
         If Arg3 <> "%3" Then GetLocalized = Replace(GetLocalized, "%3", Arg3)
 
-        Trace.WriteLine(String.Format("GetLocalized({0}, ...)={1}", Key, GetLocalized))
+        Diagnostics.Trace.WriteLine(String.Format("GetLocalized({0}, ...)={1}", Key, GetLocalized))
     End Function
 
     Public Function GetAllLocalized(ByRef Key As String) As String()
@@ -453,7 +453,7 @@ Err_Proc:
 
         GetAllLocalized = VB6.CopyArray(InternalArray)
 
-        Trace.WriteLine(String.Format("GetAllLocalized({0}, ...)={1}", Key, String.Join(",", GetAllLocalized)))
+        Diagnostics.Trace.WriteLine(String.Format("GetAllLocalized({0}, ...)={1}", Key, String.Join(",", GetAllLocalized)))
     End Function
 
 

@@ -1696,7 +1696,7 @@ Public Sub FormGeometry(ByRef CurrForm As System.Windows.Forms.Form)
 		End If
 		CurrForm.SetBounds(vLeft, vTop, vWidth, vHeight)
 		
-		Dim fv As FaxView
+		Dim fv As cFaxView
 		fv = Fax4Win.FaxView()
 		If Not fv Is Nothing Then
 			If CurrForm.Name = fv.Name Then
@@ -1723,7 +1723,7 @@ Public Sub StoreFormGeometry(ByRef CurrForm As System.Windows.Forms.Form)
 	If Not (CurrForm.WindowState = System.Windows.Forms.FormWindowState.Minimized Or CurrForm.WindowState = System.Windows.Forms.FormWindowState.Maximized Or Not CurrForm.Visible) Then
 		s = "Left=" & VB6.Format(CurrForm.Left, "0") & ";" & "Top=" & VB6.Format(CurrForm.Top, "0") & ";" & "Width=" & VB6.Format(CurrForm.Width, "0") & ";" & "Height=" & VB6.Format(CurrForm.Height, "0")
 		
-		Dim fv As FaxView
+		Dim fv As cFaxView
 		fv = Fax4Win.FaxView()
 		If Not fv Is Nothing Then
 			If CurrForm.Name = fv.Name Then

@@ -194,7 +194,7 @@ Class ProfileBlackList
                     If PersonalBlackListFileName.Text.Length = 0 Then
                         If UsePersonalBlackList.CheckState = System.Windows.Forms.CheckState.Checked Then
                             BlackList.DropAllRows()
-                            MsgBox(Localized.GetLocalized("FFax4Win.Profile.Blacklist.NoFileConfigured.Msg"), 16, Localized.GetLocalized("Fax4Win.Profile.Blacklist.NoFileConfigured.Caption"))
+                            MsgBox(Localized.GetLocalized("Fax4Win.Profile.Blacklist.NoFileConfigured.Msg"), 16, Localized.GetLocalized("Fax4Win.Profile.Blacklist.NoFileConfigured.Caption"))
                             UsePersonalBlackList.CheckState = System.Windows.Forms.CheckState.Unchecked
                         End If
                     Else

@@ -51,6 +51,17 @@ L0:
         Return ReturnValue
     End Function
 
+    ''' <summary>
+    ''' Returns the file when it is a valid fax TIFF. Otherwise the reason is shown and "" is
+    ''' returned, which the caller's FileExists test rejects.
+    ''' </summary>
+    Public Function CheckTiffImage(ByVal TiffFileName As String) As String
+        Dim TiffError As Integer = TiffQuickInfo3(TiffFileName)
+        If TiffError = 0 Then Return TiffFileName
+        MsgBoxBadTiffFile(TiffError)
+        Return ""
+    End Function
+
     Public Function NewFaxJob(ByRef TiffFileName As String, ByRef Recipients() As CallNumber_Info, ByRef JobDescription As String, ByRef BillingCode As String, ByRef UseBlackList As Boolean, ByRef UsePersonalBlackList As Boolean, Optional ByRef DoQuickFax As Boolean = False) As Boolean
         Dim ReturnValue As Boolean
         Dim Successful As Boolean = True

@@ -325,9 +325,9 @@ Module Utilities
 		Dim Message As String
 		Message = Localized.GetLocalized("Fax4Win.IPCom.ComWithXmitFailed.Msg", "%1", "%2", "%3")
 		MsgBoxFailedXmitIPC = Message
-		If Not Silent And Timer - LastMsgBoxFailedXmitIPC > 30 And Timer - LastStartXmitFailed > 1 Then
+		If Not Silent And VB.Timer - LastMsgBoxFailedXmitIPC > 30 And VB.Timer - LastStartXmitFailed > 1 Then
 			MsgBox(Message, vbCritical Or vbOKOnly, Localized.GetLocalized("Fax4Win.IPCom.ComWithXmitFailed.Caption", "%1", "%2", "%3"))
-			LastMsgBoxFailedXmitIPC = Timer
+			LastMsgBoxFailedXmitIPC = VB.Timer
 		End If
 	End Function
 
@@ -359,12 +359,12 @@ Module Utilities
 					' 100 ms and pumps messages between polls, so the new window can register
 					' itself.
 					If ShellExecute(hWnd, lpOperation, lpFile, lpParameters, AppPath, 0) > 32 Then
-						Timeout = Timer
+						Timeout = VB.Timer
 						Do 
 							Application.DoEvents()
 							Sleep(100)
 							XmitHWND = LastTransmitterHWND()
-						Loop Until XmitHWND <> 0 Or Timer - Timeout > 5
+						Loop Until XmitHWND <> 0 Or VB.Timer - Timeout > 5
 						If XmitHWND = 0 Then
 							Return 1
 						End If
@@ -374,7 +374,7 @@ Module Utilities
 					' The missing-executable box appears at most once per 5 seconds.
 					' LastStartXmitFailed is set on every failure and throttles
 					' MsgBoxFailedXmitIPC.
-					If Timer - LastMsgBoxStartXmitFailed > 5 Then
+					If VB.Timer - LastMsgBoxStartXmitFailed > 5 Then
 						MsgBox( _
 							Localized.GetLocalized( _
 								"Fax4Win.XmitExeNotFound.Msg",  _
@@ -387,9 +387,9 @@ Module Utilities
 								"%1",  _
 								"%2",  _
 								"%3"))
-						LastMsgBoxStartXmitFailed = Timer
+						LastMsgBoxStartXmitFailed = VB.Timer
 					End If
-					LastStartXmitFailed = Timer
+					LastStartXmitFailed = VB.Timer
 				End If
 			End If
 		End If
@@ -1148,6 +1148,10 @@ SafeToFailShell1:
 		End If
 	End Function
 
+	Public Enum AssocFlags
+		AssocF_Init_NoRemapCLSID = 1
+	End Enum
+
 	Public Function AssocGetCommand(
 		ByVal FileName As String,
 		Optional ByVal Verb As String = "open",
@@ -1299,7 +1303,7 @@ SafeToFailShell1:
 			Filter_Renamed
 		ComDlg.FileOpen.FilterIndex = FilterIndex
 		ComDlg.FileSave.FilterIndex = FilterIndex
-		CurrTime = Timer
+		CurrTime = VB.Timer
 		If OpenFile Then
 			If ComDlg.ShowOpen() = False Then Exit Function
 			ComDlg.FileSave.FileName = ComDlg.FileOpen.FileName
@@ -1331,12 +1335,12 @@ DefValue:
 		' An error within 0.5 s of CurrTime clears the initial directory and file name and retries
 		' the failing statement. Other errors, including any before CurrTime is set, leave the
 		' result empty.
-		If Timer - CurrTime < 0.5 Then
+		If VB.Timer - CurrTime < 0.5 Then
 			ComDlg.FileOpen.InitialDirectory = ""
 			ComDlg.FileSave.InitialDirectory = ""
 			ComDlg.FileOpen.FileName = ""
 			ComDlg.FileSave.FileName = ""
-			CurrTime = Timer
+			CurrTime = VB.Timer
 			Resume
 		End If
 	End Function

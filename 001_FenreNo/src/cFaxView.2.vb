@@ -244,7 +244,7 @@ Partial Friend Class cFaxView
             Dim pcchNeeded As Integer = 0
             ' If this query fails the builder stays empty, and those names get no directory
             ' prefix.
-            If (Fax4WinBasics.GetPrinterDriverDirectory(vbNullString, Nothing, 1, lDriverDirectory, lDriverDirectory.Capacity, pcchNeeded)) Then
+            If (Fax4WinBasics.GetPrinterDriverDirectory(Nothing, Nothing, 1, lDriverDirectory, lDriverDirectory.Capacity, pcchNeeded)) Then
                 lDriverDirectory = lDriverDirectory.Append("\3\")
             End If
             FilenameList(0) = Utilities.RegGetSetting("Files", "Raster DLL", "UniDrv.dll")

@@ -10,6 +10,7 @@ Partial Friend Class cFaxView
     Dim FormGeometryLoaded As Boolean '21.10.2010
     Dim InFaxViewFormUnload As Boolean
     Public JobList_SelectionChanged_Called As Boolean
+    Public ArgC As String
     Public ProcessingCommandLine As Boolean
     Public CommandLineProcessed As Boolean
     Public SetSendFaxToFront As Boolean

@@ -215,7 +215,7 @@ Partial Friend Class cSendFaxForm
                 ' The front page is filled from item 0, not from the item just added, and only
                 ' while its receiver fax is empty.
                 With RecipientList.Items.Item(0)
-                    FrontPageCtrl.SetRecipient(ToCompany:=(.Text), ToName:=.SubItems(1).Text, ToFax:="", ToPhone:="", ToEMail:="")
+                    FrontPageCtrl.SetRecipient(Company:=(.Text), Name_Renamed:=.SubItems(1).Text, FaxNumber:="", PhoneNumber:="")
                 End With
             End If
         End If

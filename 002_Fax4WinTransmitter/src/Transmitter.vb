@@ -33,6 +33,18 @@ Friend Partial Class Transmitter
         Return retVal
     End Function
 
+    ''' <summary>
+    ''' Sets the window's and the tray menu's captions in the current language.
+    ''' </summary>
+    Private Sub reinitLanguage()
+        Me.Text = GetLocalized("Xmit.TransmitterForm.Caption")
+        mPopShowArchive.Text = GetLocalized("Xmit.SysTray.ShowArchive")
+        mPopCheckConnection.Text = GetLocalized("Xmit.SysTray.CheckConnection")
+        mPopRestore.Text = GetLocalized("Xmit.SysTray.ShowXmit")
+        mPopPauseXmit.Text = GetLocalized("Xmit.SysTray.PauseXmit")
+        mPopExit.Text = GetLocalized("Xmit.SysTray.Exit")
+    End Sub
+
     Private Sub Transmitter_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim t_start As Double
         Dim t_last As Double
@@ -54,12 +66,7 @@ Friend Partial Class Transmitter
         If Not NeededLibrariesAccessible() Then
             End
         End If
-        Me.Text = GetLocalized("Xmit.TransmitterForm.Caption")
-        mPopShowArchive.Text = GetLocalized("Xmit.SysTray.ShowArchive")
-        mPopCheckConnection.Text = GetLocalized("Xmit.SysTray.CheckConnection")
-        mPopRestore.Text = GetLocalized("Xmit.SysTray.ShowXmit")
-        mPopPauseXmit.Text = GetLocalized("Xmit.SysTray.PauseXmit")
-        mPopExit.Text = GetLocalized("Xmit.SysTray.Exit")
+        reinitLanguage()
 
         SplitFilePath(GetLongPathName(My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe"), AppPath, AppEXEName)
         ' An empty path falls back to the registry value, and an empty exe name falls back to the

@@ -2,7 +2,7 @@ Namespace My
 Partial Class MyApplication
 
     Private Shared Sub AppDomainExceptionHandler(ByVal sender As Object, ByVal args As UnhandledExceptionEventArgs)
-        Trace.WriteLine(args.ExceptionObject)
+        Diagnostics.Trace.WriteLine(args.ExceptionObject)
     End Sub
 
     Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.StartupEventArgs) Handles Me.Startup

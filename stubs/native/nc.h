@@ -1,0 +1,20 @@
+/* Stand-in for NorvatoClient.dll (the fax client library), shared internals.
+ * Every pointer handed to the VB code is a handle in 1..0x7FFFFFFF (native-spec.md §0). */
+#ifndef NC_H
+#define NC_H
+#include <stdint.h>
+
+/* handle table (nc_core.c) */
+int nc_handle(void *p);           /* registers malloc'd memory, returns its handle (0 for NULL) */
+void *nc_ptr(int h);              /* the memory of a handle, NULL for 0 or an unknown handle */
+int nc_str(const char *s);        /* a new handle holding a copy of s (0 for NULL) */
+const char *nc_cstr(int h);       /* the string of a handle, "" for 0 or an unknown handle */
+void nc_release(int h);           /* frees the memory of a handle; 0 and unknown handles are ignored */
+char *nc_path(const char *p);     /* malloc'd copy of a Windows path with '\\' turned into '/' */
+
+/* settings store (nc_base.c), kept in Mono's registry files */
+char *nc_get_setting(const char *section, const char *key, const char *def, int hkey); /* malloc'd */
+int nc_save_setting(const char *section, const char *key, const char *value, int hkey);
+const char *nc_profile(void);     /* section of the profile faxHubLoadProfile loaded, e.g. "Default Profile" */
+
+#endif

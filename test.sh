@@ -1,0 +1,9 @@
+#!/bin/sh
+# Builds everything (build.sh), then runs the VB tests with xunit's console runner under Mono,
+# on a virtual display, since some tests open windows.
+set -e
+cd "$(dirname "$0")"
+./build.sh
+PKG=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
+cd out
+MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono "$PKG/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" Tests.dll -parallel none "$@"
