@@ -9,6 +9,6 @@ done
 cp stubs/app.config "$OUT/SetSpoolerPrivileges.dll.config"
 cp -r 001_FenreNo/src/Bundles "$OUT/"
 CC="gcc -shared -fPIC -O1"
-$CC -o "$OUT/libNorvatoClient.so" stubs/native/nc_*.c -lpthread -ltiff -lz -ldl
+$CC -o "$OUT/libNorvatoClient.so" stubs/native/nc_*.c -lpthread -ltiff -lz -ldl -lm
 $CC -o "$OUT/libFax4WinLocal.so" stubs/native/fax4winlocal.c -ldl
 $CC -o "$OUT/libwin32.so" stubs/native/win32.c -L"$OUT" -lNorvatoClient -Wl,-rpath,'$ORIGIN' -ldl

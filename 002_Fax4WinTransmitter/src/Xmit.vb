@@ -255,23 +255,23 @@ Module Xmit
     ''' </summary>
     Private Declare Ansi Function cGetJob Lib "NorvatoClient.dll" _
         Alias "?fax4WinGetJob@@YGFPBDHP6GHPBUvbFaxJob@@@ZJP6GXGGGG@Z@Z" _
-                (ByRef JobId As String, ByVal ExecutionStep As Integer, _
+                (ByVal JobId As String, ByVal ExecutionStep As Integer, _
                  ByVal GetJobDataCallBack As TransmitListAddDelegate, _
                 Optional ByVal TimeLastValidated As Integer = 0, Optional ByVal GetWeekDataCallBack As Integer = 0) As Short
 
     Private Declare Ansi Function cReleaseJob Lib "NorvatoClient.dll" _
         Alias "?fax4WinReleaseJob@@YGHPBDP6GHPBUvbFaxJob@@@ZP6GFF0@Z@Z" _
-                                (ByRef JobId As String, _
+                                (ByVal JobId As String, _
                                 Optional ByVal GetJobDataCallBack As Integer = 0, Optional ByVal GetErrorDataCallBack As Integer = 0) As Integer
 
     Private Declare Ansi Function cSet2bCancelled Lib "NorvatoClient.dll" _
         Alias "?fax4WinSet2bCancelled@@YGFPBDP6GHPBUvbFaxJob@@@ZP6GFF0@Z@Z" _
-                            (ByRef JobId As String, _
+                            (ByVal JobId As String, _
                              ByVal GetJobDataCallBack As CancelListAddDelegate, _
                              Optional ByVal GetErrorDataCallBack As Integer = 0) As Short
 
     Public Declare Ansi Function Init Lib "NorvatoClient.dll" _
-        Alias "?xmitInit@@YGHPBD0PAH@Z" (ByRef ApplExeName As String, ByRef Release As String, ByRef TermiateAsap As Integer) As Integer
+        Alias "?xmitInit@@YGHPBD0PAH@Z" (ByVal ApplExeName As String, ByVal Release As String, ByRef TermiateAsap As Integer) As Integer
     Public Declare Ansi Function TerminateThreads Lib "NorvatoClient.dll" _
         Alias "?xmitTerminateThreads@@YGHXZ" () As Integer
 
@@ -307,7 +307,7 @@ Module Xmit
 
     Private Declare Ansi Function cEncodeAuthorization Lib "NorvatoClient.dll" _
         Alias "?xmitEncode@@YGPADPBDH@Z" _
-        (ByRef PlainAuthorization As String, _
+        (ByVal PlainAuthorization As String, _
         Optional ByVal PlainAuthorizationLen As Integer = -1) As Integer
 
 #End Region

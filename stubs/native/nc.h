@@ -12,9 +12,15 @@ const char *nc_cstr(int h);       /* the string of a handle, "" for 0 or an unkn
 void nc_release(int h);           /* frees the memory of a handle; 0 and unknown handles are ignored */
 char *nc_path(const char *p);     /* malloc'd copy of a Windows path with '\\' turned into '/' */
 
-/* settings store (nc_base.c), kept in Mono's registry files */
+/* settings store (nc_settings.c), kept in Mono's registry files */
 char *nc_get_setting(const char *section, const char *key, const char *def, int hkey); /* malloc'd */
 int nc_save_setting(const char *section, const char *key, const char *value, int hkey);
 const char *nc_profile(void);     /* section of the profile faxHubLoadProfile loaded, e.g. "Default Profile" */
+char *nc_reg_dir(int hkey, const char *subkey); /* malloc'd folder of a key in Mono's store, NULL for an
+                                  unknown hive; hkey 0 = HKCU; e.g. subkey "SOFTWARE\\Norvato\\X Profile" */
+char *nc_assoc_command(const char *file_or_ext, const char *verb); /* malloc'd HKCR open command
+                                  (with its %1), NULL if none; file_or_ext "x.pdf", ".tif" or "mailto" */
+void nc_week_year(int64_t t, int flag, int *year, int *week); /* ISO week of t (0 = now), local time;
+                                  flag: January days before week 1 give (year, 0) (nc_base.c) */
 
 #endif

@@ -1,0 +1,176 @@
+/* Stand-in for NorvatoClient.dll's transmitter layer (xmit*): a worker thread in the transmitter
+ * process consumes the "Xmit.*" messages sent to its IPC window (nc_ipc.c), answers over IPC and
+ * leaves feedback lines for xmitGetFeedback, which the transmitter's Feedback timer turns into
+ * its transmit / report / cancel lists, status bar and tray.
+ * The fax server is NOT rebuilt: this part is a plain stand-in for it. There is no server, so a
+ * connection check fails after its timeout ("CONNECTION=NONE", "Fax4Win.XmitConnection=NONE"),
+ * a transmitted job gets no answer (it stays released in the outbox, listed by the transmitter),
+ * no progress, proxy-authentication or balloon line ever comes from a server. */
+#define _GNU_SOURCE
+#include <pthread.h>
+#include <stdarg.h>
+#include <stdio.h>
+#include <stdlib.h>
+#include <string.h>
+#include <strings.h>
+#include <time.h>
+#include <unistd.h>
+#include "nc.h"
+
+#define CHECK_TIMEOUT 10          /* seconds a connection check waits for the server */
+extern int nc_xmit_on;            /* nc_ipc.c */
+char *nc_ipc_next_xmit(int *from);
+int WMComSendMessageHWND(const char *text, int hwnd);
+int WMComDestruct(void);
+short fax4WinGetJobs(int step, int (*cb)(void *job), int (*yield)(int), int arg, int y, int w, int d); /* nc_jobs.c */
+
+typedef struct line { struct line *next; char *text; } line;
+static line *head, *tail;
+static pthread_mutex_t lock = PTHREAD_MUTEX_INITIALIZER;
+static pthread_t worker;
+static int running, paused, reload;
+static time_t check_start, end_at;
+static char *proxy_auth;
+
+static void feed(const char *fmt, ...)
+{
+    line *l = malloc(sizeof *l);
+    va_list a;
+    va_start(a, fmt);
+    if (vasprintf(&l->text, fmt, a) < 0) l->text = strdup("");
+    va_end(a);
+    l->next = 0;
+    pthread_mutex_lock(&lock);
+    if (tail) tail->next = l; else head = l;
+    tail = l;
+    pthread_mutex_unlock(&lock);
+}
+
+static void start_check(void)
+{
+    pthread_mutex_lock(&lock);
+    int start = !check_start;
+    if (start) check_start = time(0);
+    pthread_mutex_unlock(&lock);
+    if (start) feed("CONNECTION=TESTING");
+}
+
+static void reply_pause(int to)
+{
+    if (to) WMComSendMessageHWND(paused ? "FaxView.Info.PauseWorker=True" : "FaxView.Info.PauseWorker=False", to);
+}
+
+static void handle(const char *m, int from)
+{
+    const char *c = m + 5;                      /* after "Xmit." */
+    if (!strncasecmp(c, "Transmit(", 9)) feed("TRANSMIT%s", c + 8);
+    else if (!strncasecmp(c, "Cancel(", 7)) feed("CANCEL%s", c + 6);
+    else if (!strncasecmp(c, "Report(", 7)) feed("REPORT%s", c + 6);
+    else if (!strncasecmp(c, "Balloon(", 8)) feed("BALLOON%s", c + 7);
+    else if (!strcasecmp(c, "Reload")) reload = 1;
+    else if (!strcasecmp(c, "ForcedConnectCheck")) start_check();
+    else if (!strcasecmp(c, "Ping")) { if (from) { char r[64]; snprintf(r, sizeof r, "RE:%s", m); WMComSendMessageHWND(r, from); } }
+    else if (!strncasecmp(c, "Set.PauseWorker=", 16)) {
+        c += 16;
+        paused = !strcasecmp(c, "True") || atoi(c) != 0;
+        reply_pause(from);
+    }
+    else if (!strcasecmp(c, "Query.PauseWorker")) reply_pause(from);
+    else if (!strcasecmp(c, "End")) { feed("END"); if (!end_at) end_at = time(0) + 5; }
+    else if (strcasecmp(c, "Show")) feed("%s", m);   /* unknown: the transmitter shows it */
+    /* "Xmit.Show": a native library cannot show the Mono form; nothing is done */
+}
+
+static void *work(void *unused)
+{
+    char *m;
+    int from, failed;
+    (void)unused;
+    while (running) {
+        while ((m = nc_ipc_next_xmit(&from))) { handle(m, from); free(m); }
+        pthread_mutex_lock(&lock);
+        failed = check_start && time(0) - check_start >= CHECK_TIMEOUT;   /* no server answered */
+        if (failed) check_start = 0;
+        pthread_mutex_unlock(&lock);
+        if (failed) {
+            feed("CONNECTION=NONE");
+            WMComSendMessageHWND("Fax4Win.XmitConnection=NONE", 0);
+        }
+        if (end_at && time(0) >= end_at) {     /* asked to end, and the program did not close */
+            WMComDestruct();
+            _exit(0);
+        }
+        usleep(100000);
+    }
+    return 0;
+}
+
+int xmitInit(void *exe, void *release, int *terminateAsap)
+{
+    (void)exe; (void)release; (void)terminateAsap;
+    if (running) return 0;
+    running = reload = nc_xmit_on = 1;
+    start_check();
+    pthread_create(&worker, 0, work, 0);
+    return 0;
+}
+
+/* Reload: lists every open outbox job again; states from native-spec §0 */
+static int list_job(void *job)
+{
+    const char *id = nc_cstr(*(int *)job);
+    short st = *(short *)((char *)job + 4);
+    if (st == 15) feed("TRANSMIT(%s)", id);
+    else if (st > 15 && st < 38) feed("REPORT(%s)", id);
+    else if (st >= 38 && st < 50) feed("CANCEL(%s)", id);
+    return 0;
+}
+static int go_on(int arg) { (void)arg; return 1; }
+
+int xmitGetFeedback(void)
+{
+    line *l;
+    char *t = 0;
+    if (reload) {                /* read the job store on the caller's thread, like every other reader */
+        reload = 0;
+        fax4WinGetJobs(2, list_job, go_on, 0, 0, 0, 0);
+    }
+    pthread_mutex_lock(&lock);
+    if ((l = head)) {
+        if (!(head = l->next)) tail = 0;
+        t = l->text;
+        free(l);
+    }
+    pthread_mutex_unlock(&lock);
+    return t ? nc_handle(t) : 0;
+}
+
+int xmitSetPauseWorker(int pause) { return paused = pause != 0; }
+int xmitGetConnectCheckDuration(void) { time_t s = check_start; return s ? (int)(time(0) - s) : -1; }
+int xmitRequestVersionInfoTimeout(void) { return CHECK_TIMEOUT; }
+int xmitForceCheckConnectHTTPS(void) { start_check(); return 0; }
+/* the token fax4winInit gets for proxy-authentication requests, which a missing server never makes */
+int xmitAddressOfAsyncGetProxyAuth(void) { return 1; }
+
+void xmitSetProxyAuthString(const char *userPassword)
+{
+    free(proxy_auth);
+    proxy_auth = strdup(userPassword ? userPassword : "");
+}
+
+void doCrash(void) { abort(); }
+
+int xmitTerminateThreads(void)
+{
+    if (running) { running = 0; pthread_join(worker, 0); }
+    nc_xmit_on = 0;
+    return 0;
+}
+
+int xmitDestruct(void)
+{
+    line *l;
+    while ((l = head)) { head = l->next; free(l->text); free(l); }
+    tail = 0;
+    return 0;
+}

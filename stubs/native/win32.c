@@ -1,0 +1,540 @@
+/* Stand-in for the Win32 system libraries the program declares: kernel32, user32, advapi32,
+ * shell32, secur32, winspool.drv and gdi32 (one library, libwin32.so; the dllmap sends each DLL
+ * name here). Only the functions the VB code reaches (native-spec.md §12). Files, folders,
+ * libraries, the INI reader, the registry key functions (on Mono's registry folders), the user
+ * name and ShellExecute do the real work on this machine; window, printer and device-context
+ * functions are plain, since the windows here are Mono's and there is no Win32 window manager. */
+#define _GNU_SOURCE
+#include <dirent.h>
+#include <dlfcn.h>
+#include <errno.h>
+#include <fcntl.h>
+#include <fnmatch.h>
+#include <pwd.h>
+#include <stdint.h>
+#include <stdio.h>
+#include <stdlib.h>
+#include <string.h>
+#include <strings.h>
+#include <sys/stat.h>
+#include <sys/syscall.h>
+#include <sys/utsname.h>
+#include <sys/wait.h>
+#include <unistd.h>
+#include "nc.h"
+
+int AssocGetCommand(const char *file, const char *verb, int paste); /* nc_base.c: the command with the file pasted in */
+
+static __thread int lasterr;
+
+/* errno as a Win32 error code; always returns 0 so callers can `return fail();` */
+static int fail(void)
+{
+    switch (errno) {
+    case ENOENT: lasterr = 2; break;
+    case ENOTDIR: lasterr = 3; break;
+    case EACCES: case EPERM: case EROFS: case EISDIR: lasterr = 5; break;
+    case EEXIST: lasterr = 183; break;
+    case ENOSPC: lasterr = 112; break;
+    default: lasterr = 31;
+    }
+    return 0;
+}
+
+static char *join(const char *a, const char *b)
+{
+    char *r = malloc(strlen(a) + strlen(b) + 2);
+    sprintf(r, "%s/%s", a, b);
+    return r;
+}
+
+static char *slurp(const char *path)
+{
+    FILE *f = fopen(path, "rb");
+    char *r;
+    long n;
+    if (!f) return 0;
+    fseek(f, 0, SEEK_END);
+    n = ftell(f);
+    rewind(f);
+    r = calloc(n + 1, 1);
+    if (fread(r, 1, n, f) != (size_t)n) r[0] = 0;
+    fclose(f);
+    return r;
+}
+
+/* copies s into buf of n chars; returns its length, or the size needed (with the terminator) */
+static int fill(char *buf, int n, const char *s)
+{
+    int l = strlen(s);
+    if (n < l + 1) return l + 1;
+    strcpy(buf, s);
+    return l;
+}
+
+/* ---------------- kernel32 ---------------- */
+
+int GetLastError(void) { return lasterr; }
+void SetLastError(int e) { lasterr = e; }
+void Sleep(int ms) { usleep((useconds_t)ms * 1000); }
+int SetErrorMode(int mode) { static int old; int r = old; old = mode; return r; }
+unsigned GetCurrentThreadId(void) { return (unsigned)syscall(SYS_gettid); }
+int Wow64EnableWow64FsRedirection(int on) { return 1; } /* no redirection here */
+
+/* OSVERSIONINFO (ANSI): 5 ints then szCSDVersion[128]; the Linux kernel's release as the version */
+int GetVersionExA(int *info)
+{
+    struct utsname u;
+    if (!info || info[0] < 148 || uname(&u)) { lasterr = 87; return 0; }
+    info[1] = info[2] = info[3] = 0;
+    sscanf(u.release, "%d.%d.%d", &info[1], &info[2], &info[3]);
+    info[4] = 2; /* VER_PLATFORM_WIN32_NT */
+    snprintf((char *)(info + 5), 128, "%s %s", u.sysname, u.version);
+    return 1;
+}
+
+/* Windows library names resolved to what does that work here: the stand-ins beside the program
+ * (lib<Name>.so: NorvatoClient, Fax4WinLocal) and zlib. winhttp, libcurl and the OpenSSL pair
+ * served the original client library's server connection, which the NorvatoClient stand-in
+ * does here, so they resolve to it. */
+int LoadLibraryA(const char *name)
+{
+    static const char *map[][2] = { { "zlib", "libz.so.1" }, { "winhttp", "libNorvatoClient.so" },
+        { "libcurl", "libNorvatoClient.so" }, { "libeay32", "libNorvatoClient.so" },
+        { "ssleay32", "libNorvatoClient.so" } };
+    char *p = nc_path(name), *b = strrchr(p, '/'), lib[300];
+    void *h, **box;
+    size_t i, n;
+    b = b ? b + 1 : p;
+    n = strlen(b);
+    if (n > 4 && !strcasecmp(b + n - 4, ".dll")) b[n - 4] = 0;
+    snprintf(lib, sizeof lib, "lib%s.so", b);
+    for (i = 0; i < sizeof map / sizeof *map; i++)
+        if (!strcasecmp(b, map[i][0])) snprintf(lib, sizeof lib, "%s", map[i][1]);
+    free(p);
+    if (!(h = dlopen(lib, RTLD_NOW))) { lasterr = 126; return 0; }
+    box = malloc(sizeof h);
+    *box = h;
+    return nc_handle(box);
+}
+
+int FreeLibrary(int h)
+{
+    void **box = nc_ptr(h);
+    if (!box) return 0;
+    dlclose(*box);
+    nc_release(h);
+    return 1;
+}
+
+int GetFileAttributesA(const char *name)
+{
+    char *p = nc_path(name);
+    struct stat st;
+    int r = stat(p, &st) ? (fail(), -1) : S_ISDIR(st.st_mode) ? 16 : 128;
+    free(p);
+    return r;
+}
+
+int CreateDirectoryA(const char *name, void *sa)
+{
+    char *p = nc_path(name);
+    int r = mkdir(p, 0777) ? fail() : 1;
+    free(p);
+    return r;
+}
+
+int DeleteFileA(const char *name)
+{
+    char *p = nc_path(name);
+    int r = unlink(p) ? fail() : 1;
+    free(p);
+    return r;
+}
+
+int CopyFileA(const char *from, const char *to, int failIfExists)
+{
+    char *a = nc_path(from), *b = nc_path(to), buf[65536];
+    int in = open(a, O_RDONLY), out = -1, r = 0;
+    ssize_t n;
+    if (in >= 0) out = open(b, O_WRONLY | O_CREAT | O_TRUNC | (failIfExists ? O_EXCL : 0), 0666);
+    if (out >= 0) {
+        while ((n = read(in, buf, sizeof buf)) > 0 && write(out, buf, n) == n) ;
+        r = n == 0;
+    }
+    if (!r) fail();
+    if (in >= 0) close(in);
+    if (out >= 0) close(out);
+    free(a);
+    free(b);
+    return r;
+}
+
+/* handles are the file descriptors, -1 on failure; dispositions 1..5 as in Win32 */
+int CreateFileA(const char *name, int access, int share, void *sa, int disp, int flags, int tmpl)
+{
+    static const int dflags[] = { 0, O_CREAT | O_EXCL, O_CREAT | O_TRUNC, 0, O_CREAT, O_TRUNC };
+    int rd = access & (int)0x80000000, wr = access & 0x40000000, fd;
+    char *p;
+    if (disp < 1 || disp > 5) { lasterr = 87; return -1; }
+    p = nc_path(name);
+    fd = open(p, (rd && wr ? O_RDWR : wr ? O_WRONLY : O_RDONLY) | dflags[disp] | O_CLOEXEC, 0666);
+    if (fd < 0) fail();
+    free(p);
+    return fd;
+}
+
+/* the count from VB is Len() in UTF-16 units; the buffer arrives as UTF-8, so all of it is written */
+int WriteFile(int h, const char *buf, int n, int *written, int ovl)
+{
+    ssize_t r = write(h, buf, strlen(buf));
+    if (written) *written = r < 0 ? 0 : (int)r;
+    return r < 0 ? fail() : 1;
+}
+
+int CloseHandle(int h) { return close(h) ? fail() : 1; }
+
+int SetFilePointer(int h, int lo, int *hi, int method)
+{
+    off_t r = lseek(h, hi ? (off_t)((int64_t)*hi << 32 | (uint32_t)lo) : lo, method);
+    if (r < 0) return fail(), -1;
+    if (hi) *hi = (int)((int64_t)r >> 32);
+    return (int)r;
+}
+
+/* FindFirstFileA / FindNextFileA: WIN32_FIND_DATAA (ANSI, 320 bytes) */
+struct finddata {
+    uint32_t attr, created[2], accessed[2], written[2], sizehi, sizelo, res[2];
+    char name[260], alt[14];
+};
+struct search { DIR *d; char *dir; char pat[]; };
+
+static int findnext(struct search *s, struct finddata *fd)
+{
+    struct dirent *e;
+    struct stat st;
+    char *p;
+    uint64_t t;
+    while ((e = readdir(s->d)))
+        if (!fnmatch(s->pat, e->d_name, FNM_CASEFOLD | FNM_NOESCAPE)) {
+            p = join(s->dir, e->d_name);
+            memset(fd, 0, sizeof *fd);
+            if (!stat(p, &st)) {
+                fd->attr = S_ISDIR(st.st_mode) ? 16 : 128;
+                fd->sizehi = (uint64_t)st.st_size >> 32;
+                fd->sizelo = (uint32_t)st.st_size;
+                t = ((uint64_t)st.st_mtime + 11644473600ULL) * 10000000ULL; /* FILETIME */
+                fd->written[0] = fd->accessed[0] = fd->created[0] = (uint32_t)t;
+                fd->written[1] = fd->accessed[1] = fd->created[1] = (uint32_t)(t >> 32);
+            }
+            snprintf(fd->name, sizeof fd->name, "%s", e->d_name);
+            free(p);
+            return 1;
+        }
+    lasterr = 18; /* ERROR_NO_MORE_FILES */
+    return 0;
+}
+
+int FindFirstFileA(const char *pattern, struct finddata *fd)
+{
+    char *p = nc_path(pattern), *slash = strrchr(p, '/');
+    struct search *s = malloc(sizeof *s + strlen(p) + 1);
+    strcpy(s->pat, slash ? slash + 1 : p);
+    if (!slash) { free(p); p = strdup("."); }
+    else slash[slash == p] = 0;
+    s->dir = p;
+    if (!(s->d = opendir(s->dir))) { fail(); free(s->dir); free(s); return -1; }
+    if (!findnext(s, fd)) { lasterr = 2; closedir(s->d); free(s->dir); free(s); return -1; }
+    return nc_handle(s);
+}
+
+int FindNextFileA(int h, struct finddata *fd)
+{
+    struct search *s = nc_ptr(h);
+    return s ? findnext(s, fd) : 0;
+}
+
+int FindClose(int h)
+{
+    struct search *s = nc_ptr(h);
+    if (!s) return 0;
+    closedir(s->d);
+    free(s->dir);
+    nc_release(h);
+    return 1;
+}
+
+/* no 8.3 names here: the path itself, with '/' separators, if it exists */
+int GetShortPathNameA(const char *longp, char *shortp, int n)
+{
+    char *p = nc_path(longp);
+    int r = access(p, F_OK) ? fail() : fill(shortp, n, p);
+    free(p);
+    return r;
+}
+
+int GetSystemDirectoryA(char *buf, int n) { return fill(buf, n, "/usr/lib"); }
+
+int GetCurrentDirectoryA(int n, char *buf)
+{
+    char cwd[4096];
+    return getcwd(cwd, sizeof cwd) ? fill(buf, n, cwd) : fail();
+}
+
+/* GetPrivateProfileStringW: the value of key in [section] of an INI file, or the default; returns
+ * the characters copied. Mono hands a Declare's ByVal String over as UTF-8 bytes even in a
+ * "Declare Unicode" (VBByRefStr ignores the character set), so the strings are char*. */
+int GetPrivateProfileStringW(const char *sec, const char *key, const char *def, char *ret, int size,
+                             const char *file)
+{
+    char *p = nc_path(file), *text = slurp(p), *line, *save = 0, *v, *e;
+    const char *val = def ? def : "";
+    int in = 0, n = 0, chars = 0;
+    for (line = text ? strtok_r(text, "\r\n", &save) : 0; line; line = strtok_r(0, "\r\n", &save)) {
+        while (*line == ' ' || *line == '\t') line++;
+        if (*line == '[') {
+            e = strchr(line, ']');
+            in = e && (size_t)(e - line - 1) == strlen(sec) && !strncasecmp(line + 1, sec, e - line - 1);
+        } else if (in && (e = strchr(line, '='))) {
+            for (v = e; v > line && (v[-1] == ' ' || v[-1] == '\t'); v--) ;
+            if ((size_t)(v - line) == strlen(key) && !strncasecmp(line, key, v - line)) {
+                for (v = e + 1; *v == ' ' || *v == '\t'; v++) ;
+                for (e = v + strlen(v); e > v && (e[-1] == ' ' || e[-1] == '\t'); e--) ;
+                if (e - v >= 2 && (*v == '"' || *v == '\'') && e[-1] == *v) v++, e--;
+                *e = 0;
+                val = v;
+                break;
+            }
+        }
+    }
+    for (; val[n] && n < size - 1; n++) chars += ((unsigned char)val[n] & 0xC0) != 0x80;
+    if (size > 0) { memcpy(ret, val, n); ret[n] = 0; }
+    free(p);
+    free(text);
+    return chars;
+}
+
+/* ---------------- user32, gdi32, winspool: plain (no Win32 windows, printers or DCs here) ---------------- */
+
+int SetWindowLongA(int hwnd, int index, intptr_t value) { return 0; } /* the delegate is never called */
+int CallWindowProcA(int prev, int hwnd, int msg, int w, int l) { return 0; }
+int GetWindowLongA(int hwnd, int index) { return hwnd && index == -16 ? 0x50000000 : 0; } /* GWL_STYLE: a visible child window */
+int SendMessageA(intptr_t hwnd, int msg, intptr_t w, intptr_t l) { return 0; }
+intptr_t GetForegroundWindow(void) { return 0; }
+unsigned GetWindowThreadProcessId(intptr_t hwnd, unsigned *pid) { return 0; }
+int AttachThreadInput(unsigned a, unsigned b, int on) { return 0; }
+int BringWindowToTop(intptr_t hwnd) { return 0; }
+int ShowWindow(intptr_t hwnd, int cmd) { return 0; }
+int IsWindowVisible(intptr_t hwnd) { return 0; }
+int CreateDCA(const char *drv, const char *dev, int out, int init) { return 0; }
+
+/* MAPVK_VK_TO_CHAR (type 2): the unshifted character of a virtual key, 0 if none */
+int MapVirtualKeyA(int vk, int type)
+{
+    static const char oem[] = "+,-."; /* VK_OEM_PLUS .. VK_OEM_PERIOD */
+    if (type != 2) return 0;
+    if ((vk >= '0' && vk <= '9') || (vk >= 'A' && vk <= 'Z') || vk == ' ') return vk;
+    if (vk >= 0x60 && vk <= 0x69) return '0' + vk - 0x60;
+    if (vk >= 0x6A && vk <= 0x6F && vk != 0x6C) return "*+ -./"[vk - 0x6A];
+    if (vk >= 0xBB && vk <= 0xBE) return oem[vk - 0xBB];
+    return 0;
+}
+
+/* the printer-driver folder: CUPS keeps its printer descriptions here */
+int GetPrinterDriverDirectoryA(char *name, char *env, int level, char *buf, int size, int *needed)
+{
+    const char *d = "/usr/share/ppd";
+    *needed = strlen(d) + 1;
+    if (size < *needed) { lasterr = 122; return 0; }
+    strcpy(buf, d);
+    return 1;
+}
+
+/* ---------------- advapi32: keys in Mono's registry folders (nc_reg_dir) ---------------- */
+
+struct key { int hive; char sub[]; };
+
+static char *keydir(int h, const char *sub)
+{
+    struct key *k = h < 0 ? 0 : nc_ptr(h);
+    char *s, *d;
+    if (!k) return nc_reg_dir(h, sub ? sub : "");
+    if (!sub || !*sub) return nc_reg_dir(k->hive, k->sub);
+    s = malloc(strlen(k->sub) + strlen(sub) + 2);
+    sprintf(s, "%s\\%s", k->sub, sub);
+    d = nc_reg_dir(k->hive, s);
+    free(s);
+    return d;
+}
+
+/* the default (unnamed) value's entry in values.xml: start, and *end just past it */
+static char *defentry(char *x, char **end)
+{
+    char *s = x ? strstr(x, "<value name=\"\"") : 0, *e;
+    if (!s || !(e = strchr(s, '>'))) return 0;
+    e = e[-1] == '/' ? e + 1 : strstr(e, "</value>") ? strstr(e, "</value>") + 8 : e + 1;
+    *end = e + (*e == '\n');
+    return s;
+}
+
+/* Keys without a folder count as present and empty: Mono makes the folder on the first write. */
+int RegOpenKeyExA(int hkey, const char *sub, int opt, int sam, int *res)
+{
+    struct key *k = malloc(sizeof *k + strlen(sub ? sub : "") + 1);
+    k->hive = hkey;
+    strcpy(k->sub, sub ? sub : "");
+    *res = nc_handle(k);
+    return 0;
+}
+
+int RegCloseKey(int h) { nc_release(h); return 0; }
+
+/* the default value of a key (REG_SZ), Windows' size rules (234 = ERROR_MORE_DATA) */
+int RegQueryValueA(int h, const char *sub, char *buf, int *cb)
+{
+    char *d = keydir(h, sub), *f = join(d, "values.xml"), *x = slurp(f), *e, *s = defentry(x, &e);
+    char *v = "", *o, *i;
+    int r = 0;
+    if (s && (s = strchr(s, '>'))[-1] != '/' && (e = strstr(s, "</value>"))) {
+        *e = 0;
+        for (v = o = i = s + 1; *i; *o++ = *i++)
+            if (*i == '&') {
+                static const char *ent[] = { "&amp;&", "&lt;<", "&gt;>", "&quot;\"", "&apos;'" };
+                size_t j, l;
+                for (j = 0; j < 5; j++)
+                    if (!strncmp(i, ent[j], l = strlen(ent[j]) - 1)) { i += l - 1; *i = ent[j][l]; break; }
+            }
+        *o = 0;
+    }
+    if (buf && *cb < (int)strlen(v) + 1) r = 234;
+    else if (buf) strcpy(buf, v);
+    *cb = strlen(v) + 1;
+    free(d); free(f); free(x);
+    return r;
+}
+
+static void mkdirs(char *d)
+{
+    char *c;
+    for (c = d + 1; *c; c++)
+        if (*c == '/') { *c = 0; mkdir(d, 0777); *c = '/'; }
+    mkdir(d, 0777);
+}
+
+/* sets the default value of a key, creating the key; 5 (access denied) if the store is not writable */
+int RegSetValueA(int h, const char *sub, int type, const char *data, int cb)
+{
+    char *d = keydir(h, sub), *f = join(d, "values.xml"), *x, *s, *e;
+    FILE *o;
+    if (type != 1) { free(d); free(f); return 87; }
+    mkdirs(d);
+    x = slurp(f);
+    if ((s = defentry(x, &e))) memmove(s, e, strlen(e) + 1);
+    s = x ? strstr(x, "</values>") : 0;
+    if (!(o = fopen(f, "w"))) { free(d); free(f); free(x); return 5; }
+    if (s) fwrite(x, 1, s - x, o);
+    else fputs("<values>\n", o);
+    fputs("<value name=\"\"\ntype=\"string\">", o);
+    for (; *data; data++)
+        if (*data == '&') fputs("&amp;", o);
+        else if (*data == '<') fputs("&lt;", o);
+        else if (*data == '>') fputs("&gt;", o);
+        else if (*data == '"') fputs("&quot;", o);
+        else fputc(*data, o);
+    fputs("</value>\n", o);
+    fputs(s ? s : "</values>\n", o);
+    fclose(o);
+    free(d); free(f); free(x);
+    return 0;
+}
+
+/* deletes a key's folder; like Windows, a key that still has subkeys is refused (5) */
+int RegDeleteKeyA(int hkey, const char *sub)
+{
+    char *d = keydir(hkey, sub), *p;
+    DIR *dir = opendir(d);
+    struct dirent *e;
+    int r = 0;
+    if (dir) {
+        while ((e = readdir(dir)))
+            if (e->d_type == DT_REG) { p = join(d, e->d_name); unlink(p); free(p); }
+        closedir(dir);
+    }
+    if (rmdir(d)) r = errno == ENOENT ? 2 : 5;
+    free(d);
+    return r;
+}
+
+static struct passwd *me(void) { return getpwuid(getuid()); }
+
+/* the login name; size query as in Win32 (122 = ERROR_INSUFFICIENT_BUFFER) */
+int GetUserNameA(char *buf, int *size)
+{
+    struct passwd *pw = me();
+    int n;
+    if (!pw) return fail();
+    n = fill(buf, *size, pw->pw_name);
+    if (n == (int)strlen(pw->pw_name)) { *size = n + 1; return 1; }
+    *size = n;
+    lasterr = 122;
+    return 0;
+}
+
+/* ---------------- secur32 ---------------- */
+
+/* NameDisplay (3): the full name of the passwd entry; NameUserPrincipal (8): its field that holds
+ * an e-mail address. 1332 (ERROR_NONE_MAPPED) when there is none, 234 with the size needed. */
+int GetUserNameExA(int format, char *buf, int *size)
+{
+    struct passwd *pw = me();
+    char g[512], *p = g, *f, *v = 0;
+    int i = 0, n;
+    snprintf(g, sizeof g, "%s", pw && pw->pw_gecos ? pw->pw_gecos : "");
+    while ((f = strsep(&p, ",")) && !v)
+        if (format == 3 ? i++ == 0 : format == 8 && strchr(f, '@') != 0) v = f;
+    if (!v || !*v) { lasterr = 1332; return 0; }
+    n = fill(buf, *size, v);
+    *size = n;
+    if (n == (int)strlen(v)) return 1;
+    lasterr = 234;
+    return 0;
+}
+
+/* ---------------- shell32 ---------------- */
+
+/* ShellExecuteA: a .exe (a program of this product) runs under mono; another file is opened by
+ * the command of its HKCR association (31 if it has none); a file that is not there answers 2.
+ * A bare program name (the code passes "notepad" with a file) is not here: the file it is given
+ * is opened by its association instead. Relative names are taken from lpDirectory, which is also
+ * the working folder; the callers pass at most one argument. Not waited for; > 32 is success. */
+int ShellExecuteA(int hwnd, const char *op, const char *file, const char *params, const char *dir, int show)
+{
+    char *d = nc_path(dir), *f = nc_path(file), *a = nc_path(params), *full, *cmd = 0;
+    char *argv[4] = { 0 };
+    const char *verb = op && *op ? op : "open";
+    struct stat st;
+    size_t n;
+    int r = 33, h;
+    pid_t pid = 0;
+    full = *f != '/' && *d ? join(d, f) : strdup(f);
+    if (stat(full, &st) && !strchr(f, '/') && *a && !stat(a, &st)) { free(full); full = strdup(a); *a = 0; }
+    n = strlen(full);
+    if (stat(full, &st)) r = 2;
+    else if (n > 4 && !strcasecmp(full + n - 4, ".exe")) {
+        argv[0] = "mono"; argv[1] = full; argv[2] = *a ? a : 0;
+    } else if ((h = AssocGetCommand(full, verb, 1))) {
+        argv[0] = "/bin/sh"; argv[1] = "-c"; argv[2] = cmd = strdup(nc_cstr(h));
+        nc_release(h);
+    } else r = 31;
+    if (r > 32 && (pid = fork()) == 0) { /* the grandchild runs it; nothing is left to reap */
+        if (fork() == 0) {
+            if (*d && chdir(d)) _exit(127);
+            execvp(argv[0], argv);
+            _exit(127);
+        }
+        _exit(0);
+    }
+    if (r > 32 && pid > 0) waitpid(pid, 0, 0);
+    free(d); free(f); free(a); free(full); free(cmd);
+    return r;
+}
