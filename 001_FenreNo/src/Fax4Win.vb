@@ -300,11 +300,13 @@ L0:
                 Dim ItemNV As ListViewItem
                 For Each ItemNV In NVListView.Items
                     Dim ItemVis As ListViewItem = ItemNV.Clone
-                    ' The name of the clone and of each subitem is set explicitly, so key lookups
-                    ' in JobList find the copied entries.
+                    ' The name, image key and subitem tags of the clone are set explicitly, so key
+                    ' lookups in JobList find the copied entries with their icons and paths.
                     ItemVis.Name = ItemNV.Name
+                    ItemVis.ImageKey = ItemNV.ImageKey
                     For i As Integer = 0 To ItemNV.SubItems.Count - 1
                         ItemVis.SubItems.Item(i).Name = ItemNV.SubItems.Item(i).Name
+                        ItemVis.SubItems.Item(i).Tag = ItemNV.SubItems.Item(i).Tag
                     Next
                     FaxView.JobList.Items.Add(ItemVis)
                 Next

@@ -138,7 +138,7 @@ Partial Friend Class cReportForm
 			If FinalReport.Items(Atom).SubItems.Count < 4 Then
                 FinalReport.Items(Atom).Selected = True
             Else
-                If FinalReport.Items(Atom).SubItems(4).Text <> "OK" Then 'If OkColumn
+                If FinalReport.Items(Atom).SubItems(5).Text <> "OK" Then 'If OkColumn
                     FinalReport.Items(Atom).Selected = True
                 Else 'If OkColumn
                     FinalReport.Items(Atom).Selected = False
@@ -379,8 +379,8 @@ SaveFailed:
     End Sub
     Public Sub Menu_PopUp_CopyFaxId_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Menu_PopUp_CopyFaxId.Click
         If Not FinalReport.FocusedItem Is Nothing Then
-            If Not FinalReport.FocusedItem.SubItems(Fax4Win.ReportForm().FinalReport.Columns.Item("RF_CH_DravotecFaxId").Index).Text Is String.Empty Then
-                My.Computer.Clipboard.SetText(FinalReport.FocusedItem.SubItems(Fax4Win.ReportForm().FinalReport.Columns.Item("RF_CH_DravotecFaxId").Index).Text)
+            If Not FinalReport.FocusedItem.SubItems(Fax4Win.ReportForm().FinalReport.Columns.Item("RF_CH_RetarusFaxId").Index).Text Is String.Empty Then
+                My.Computer.Clipboard.SetText(FinalReport.FocusedItem.SubItems(Fax4Win.ReportForm().FinalReport.Columns.Item("RF_CH_RetarusFaxId").Index).Text)
             End If
         End If
     End Sub

@@ -247,7 +247,7 @@ int isoTime2WindowsTime(const char *s)
     char b[64];
     if (!iso_tm(s, &tm)) return nc_str(s ? s : "");
     mktime(&tm);
-    strftime(b, sizeof b, "%d.%m.%Y %H:%M:%S", &tm);
+    strftime(b, sizeof b, "%d.%m.%Y %H:%M", &tm); /* the profiles' default date and time format, which the job list sorts by */
     return nc_str(b);
 }
 

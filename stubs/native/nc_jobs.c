@@ -100,6 +100,8 @@ static void boxdir(char *dir, int step, time_t t)
 }
 
 static char *fpath(char *p, J *j, const char *ext) { snprintf(p, 1200, "%s/job-%s.%s", j->dir, j->id, ext); return p; }
+/* a path handed to VB, with the '\\' separators that the VB code splits on */
+static int winpath(char *p) { char *c; for (c = p; *c; c++) if (*c == '/') *c = '\\'; return nc_str(p); }
 
 static int load(J *j)
 {
@@ -235,15 +237,15 @@ static int emit(J *j, jobcb cb)
     b.CountTotal = j->total; b.CountSucceeded = j->ok; b.CountFailed = j->failed;
     b.CountCancelled = j->cancelled; b.CountKilled = j->killed;
     b.Priority = j->prio; b.PageCount = j->pages;
-    b.cDistributionFileName = nc_str(fpath(p, j, "lst"));
+    b.cDistributionFileName = winpath(fpath(p, j, "lst"));
     b.cStatusString = j->state == 50 && *j->status ? nc_str(j->status) : 0;
     b.cRecipient = *j->recipient ? nc_str(j->recipient) : 0;
     b.cCsid = nc_str(j->csid);
     b.cError = *j->error ? nc_str(j->error) : 0;
-    b.cTiffFileName = nc_str(fpath(p, j, "tif"));
-    b.TiffFileSize = stat(p, &st) ? 0 : (int)st.st_size;
+    b.TiffFileSize = stat(fpath(p, j, "tif"), &st) ? 0 : (int)st.st_size;
+    b.cTiffFileName = winpath(p);
     b.cComment = *j->comment ? nc_str(j->comment) : 0;
-    b.cReportFileName = nc_str(fpath(p, j, "rep"));
+    b.cReportFileName = winpath(fpath(p, j, "rep"));
     b.cBillingCode = *j->billing ? nc_str(j->billing) : 0;
     wyd(t, &b.Year, &b.WeekNumber, &b.DayNumber);
     b.canUpdateReport = j->step == 2;
