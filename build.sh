@@ -3,12 +3,14 @@
 set -e
 cd "$(dirname "$0")"
 OUT=$(mkdir -p "${OUT:-out}" && cd "${OUT:-out}" && pwd)
-for p in 002_Fax4WinTransmitter/src/Fax4WinTransmitter.vbproj 003_SetSpoolerPrivileges/example/GetVersionExample.vbproj tests/Tests.vbproj; do
+for p in stubs/Outlook/Outlook.vbproj 002_Fax4WinTransmitter/src/Fax4WinTransmitter.vbproj 003_SetSpoolerPrivileges/example/GetVersionExample.vbproj tests/Tests.vbproj; do
     dotnet build "$p" -c Release -o "$OUT" -nologo -v q -clp:ErrorsOnly
 done
 cp stubs/app.config "$OUT/SetSpoolerPrivileges.dll.config"
 cp -r 001_FenreNo/src/Bundles "$OUT/"
+mkdir -p "$OUT/Temp" # the work folder that an installation provides beside the program
 CC="gcc -shared -fPIC -O1"
 $CC -o "$OUT/libNorvatoClient.so" stubs/native/nc_*.c -lpthread -ltiff -lz -ldl -lm
 $CC -o "$OUT/libFax4WinLocal.so" stubs/native/fax4winlocal.c -ldl
 $CC -o "$OUT/libwin32.so" stubs/native/win32.c -L"$OUT" -lNorvatoClient -Wl,-rpath,'$ORIGIN' -ldl
+$CC -o "$OUT/libodbc32shim.so" stubs/native/odbc32.c -lodbc

@@ -236,7 +236,7 @@ Public Class UpdateForm
                 Else
                     tmpProxyPort = "http://" & tmpProxyPort
                 End If
-                tmpWebProxy.GetProxy(New System.Uri(tmpProxyPort))
+                tmpWebProxy = New System.Net.WebProxy(tmpProxyPort) With {.Credentials = tmpWebProxy.Credentials}
             End If
 
             Select Case tmpUseProxy
