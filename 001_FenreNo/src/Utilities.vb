@@ -80,10 +80,10 @@ Module Utilities
 	Public Declare Function Rtf2Tiff Lib "NorvatoClient.dll" Alias "?rtf2tiffConvert@@YGHPBD0HHHHH0@Z" (ByVal RTF_FileName As String, ByVal TiffFileName As String, Optional ByVal BorderLeftMM As Integer = 0, Optional ByVal BorderTopMM As Integer = 0, Optional ByVal BorderRightMM As Integer = 0, Optional ByVal BorderBottomMM As Integer = 0, Optional ByVal UseHighRes As Integer = -1, Optional ByVal PrinterName As String = "Norvato") As Integer
 	Public Declare Function RegGetWordpadMargins Lib "NorvatoClient.dll" Alias "?regGetWordpadMargins@@YGHAAH000PAUHKEY__@@@Z" (ByRef BorderLeftMM As Integer, ByRef BorderTopMM As Integer, ByRef BorderRightMM As Integer, ByRef BorderBottomMM As Integer, Optional ByVal RootKey As Integer = 0) As Integer
 
-	Private Declare Function cGetUserName Lib "advapi32.dll" Alias "GetUserNameA" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByVal lpBuffer As String, ByRef nSize As Integer) As Integer
-	Private Declare Function cGetUserNameEx Lib "secur32.dll" Alias "GetUserNameExA" (ByVal Format As Integer, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByVal Buffer As String, ByRef nSize As Integer) As Integer
+	Private Declare Function cGetUserName Lib "advapi32.dll" Alias "GetUserNameA" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByRef lpBuffer As String, ByRef nSize As Integer) As Integer
+	Private Declare Function cGetUserNameEx Lib "secur32.dll" Alias "GetUserNameExA" (ByVal Format As Integer, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByRef Buffer As String, ByRef nSize As Integer) As Integer
 
-	Public Declare Function FindFirstFile Lib "kernel32" Alias "FindFirstFileA" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByVal FileName As String, ByRef FindFileData As WIN32_FIND_DATA) As Integer
+	Public Declare Function FindFirstFile Lib "kernel32" Alias "FindFirstFileA" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByRef FileName As String, ByRef FindFileData As WIN32_FIND_DATA) As Integer
 	Public Declare Function FindNextFile Lib "kernel32" Alias "FindNextFileA" (ByVal FindHandle As Integer, ByRef FindFileData As WIN32_FIND_DATA) As Integer
 	Public Declare Function FindClose Lib "kernel32" (ByVal FindHandle As Integer) As Integer
 	Public Structure FILETIME
@@ -113,7 +113,7 @@ Module Utilities
 	Private Declare Function cInternetGetConnectedState Lib "Wininet" Alias "InternetGetConnectedState" (ByRef flags As Integer, Optional ByVal reserved As Integer = 0) As Integer
 	Private Declare Function cIsNetworkAlive Lib "Sensapi" Alias "IsNetworkAlive" (ByRef flags As Integer) As Integer
 
-	Private Declare Function MSCopyFile Lib "kernel32" Alias "CopyFileA" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByVal lpExistingFileName As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByVal lpNewFileName As String, Optional ByVal bFailIfExists As Integer = 0) As Integer
+	Private Declare Function MSCopyFile Lib "kernel32" Alias "CopyFileA" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByRef lpExistingFileName As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByRef lpNewFileName As String, Optional ByVal bFailIfExists As Integer = 0) As Integer
 	Private Declare Function VELVIREXFileCopy Lib "NorvatoClient.dll" Alias "?myFileCopy@@YGFPBD0@Z" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByRef Source As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByRef Destination As String) As Short
 
 	Private Declare Function Wow64EnableWow64FsRedirection Lib "Kernel32.dll" (ByVal Wow64FsEnableRedirection As Boolean) As Boolean
