@@ -730,7 +730,7 @@ NextMatch_Exit:
                 ' expect data in the shape of:   CallNumber, Comment, today's date
                 '
                 ImportCallnumbers(ImportIndex).Comment = ImportSplit(1)
-                ImportCallnumbers(ImportIndex).Date_Renamed = Today
+                ImportCallnumbers(ImportIndex).Date_Renamed = VB6.Format(Today, "dd.MM.yyyy")
                 ' A comment or date filled in here is not in the file, so the file is not recorded
                 ' as loaded; see the ForceComments test below.
                 ForceComments = True
@@ -740,7 +740,7 @@ NextMatch_Exit:
                 ' only the CallNumber has been found
                 '
                 ImportCallnumbers(ImportIndex).Comment = Localized.GetLocalized("Fax4Win.BlackList.ClickHereToAdd", "%1", "%2", "%3")
-                ImportCallnumbers(ImportIndex).Date_Renamed = Today
+                ImportCallnumbers(ImportIndex).Date_Renamed = VB6.Format(Today, "dd.MM.yyyy")
                 ForceComments = True
             End If
             '

@@ -315,7 +315,7 @@ Partial Friend Class cSendFaxForm
             Else
                 AoIddiff = 0
                 FrontPagePath = FaxPageInsert(FrontPageTiffDefaultFileName, AoIddiff)
-                If Len(DidItFail) > 0 Then
+                If Len(FrontPagePath) > 0 Then
                     ' Abbruchnachricht weitergeben
                     FrontPagePath = Localized.GetLocalized("Fax4Win.SendFax.SendJobFailed.Msg.PrependingFrontPageFailed", FrontPagePath, "%2", "%3")
                     Cursor = System.Windows.Forms.Cursors.Default

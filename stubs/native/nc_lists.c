@@ -57,12 +57,13 @@ int listView2File(int hwnd, const char *file, int header, const char *sep, char 
     char *name = *file ? nc_path(file) : strdup("/tmp/nc-listXXXXXX");
     int i, c, nc, ns, n;
     gzFile f = 0;
-    M(thread_attach)(M(get_root_domain)());
+    void *sd, *gc = M(threads_enter_gc_unsafe_region)(&sd); /* the P/Invoke left the runtime: re-enter it */
     if (img && (k = M(class_from_name)(img, "System.Windows.Forms", "Control"))
         && (m = M(class_get_method_from_name)(k, "FromHandle", 1)))
         lv = M(runtime_invoke)(m, 0, a, &exc);
     if (lv && !exc && !*file) close(mkstemp(name));
     if (!lv || exc || !(f = gzopen(name, gz ? "wb" : "wbT"))) {
+        M(threads_exit_gc_unsafe_region)(gc, &sd);
         free(name);
         return 0;
     }
@@ -79,6 +80,7 @@ int listView2File(int hwnd, const char *file, int header, const char *sep, char 
         gzputc(f, '\n');
     }
     gzclose(f);
+    M(threads_exit_gc_unsafe_region)(gc, &sd);
     return nc_handle(name);
 }
 

@@ -1,0 +1,163 @@
+''' <summary>
+''' Documents and lists (jobs 31-33, 36, 40): fax TIFFs rendered, merged, converted and checked,
+''' recipient lists saved and loaded, the personal blacklist list, through the program's own
+''' modules and windows.
+''' </summary>
+Public Class DocumentsTests
+    Public Sub New()
+        ProgramStart.Run()
+        Localized.setCurrentLangCode("en_US")
+    End Sub
+
+    Private Shared Function Dir() As String
+        Dim D As String = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "docs")
+        IO.Directory.CreateDirectory(D)
+        Return D
+    End Function
+
+    ''' <summary>A blank fax page from the cover-page path (FrontPage.GenerateTiff, Rtf2Tiff).</summary>
+    Private Shared Function CoverPage(ByVal Name As String, ByVal Fine As Integer) As String
+        Dim Rtf As String = IO.Path.Combine(Dir(), "cover.rtf")
+        IO.File.WriteAllText(Rtf, "{\rtf1 Fax4Win.FrontPage.ReplaceTag.Subject}")
+        Dim R(0) As FrontPage.StringReplacement
+        R(0).Pattern = FrontPage.TagSubject
+        R(0).Replace = "Offer"
+        Dim Tif As String = IO.Path.Combine(Dir(), Name)
+        Assert.Equal("", FrontPage.GenerateTiff(R, Rtf, Tif, 10, 0, 10, 10, Fine, "Norvato", True))
+        Return Tif
+    End Function
+
+    Private Shared Function Pages(ByVal Tif As String, ByRef Fine As Integer) As Integer
+        Dim N As Integer
+        Assert.Equal(0, Utilities.TiffQuickInfo2(Tif, N, Fine, True))
+        Return N
+    End Function
+
+    ''' <summary>Runs Action while a timer closes the message boxes it opens; gives their count.</summary>
+    Private Shared Function Answered(ByVal Action As Action) As Integer
+        Dim N As Integer
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               Dim Boxes As New List(Of Form)
+                               For Each F As Form In Application.OpenForms
+                                   If F.GetType().Name = "MessageBoxForm" Then Boxes.Add(F)
+                               Next
+                               For Each F As Form In Boxes
+                                   N += 1
+                                   F.Close()
+                               Next
+                           End Sub
+        T.Start()
+        Try
+            Action()
+        Finally
+            T.Dispose()
+        End Try
+        Return N
+    End Function
+
+    <Fact>
+    Public Sub MergedTiffsAddUpTheirPages()
+        Dim One As String = CoverPage("one.tif", 1), Fine As Integer
+        Dim Two As String = "", Three As String = ""
+        Assert.Equal("", SendFax.FaxPageInsert(One, One, 1, Two))
+        Assert.Equal("", SendFax.FaxPageInsert(Two, CoverPage("low.tif", 0), 0, Three))
+        Assert.Equal(2, Pages(Two, Fine))
+        Assert.Equal(3, Pages(Three, Fine))
+        Assert.Equal(0, Fine) ' the inserted normal page came first
+    End Sub
+
+    <Fact>
+    Public Sub FilesThatAreNoFaxTiffsAreRefusedWithTheirReason()
+        Dim Text As String = IO.Path.Combine(Dir(), "letter.tif")
+        IO.File.WriteAllText(Text, "Dear Sir")
+        Assert.Equal(-1, Utilities.TiffQuickInfo3(Text))
+        Assert.Contains("not a TIFF", Utilities.BadTiffFileMessage(-1))
+        Dim Merged As String = ""
+        Assert.Equal(Localized.GetLocalized("Fax4Win.SendFax.FaxPageInsertFailed.FileAccess"), SendFax.FaxPageInsert(CoverPage("p.tif", 1), Text, 1, Merged))
+        ' a real TIFF of the wrong kind: 8 x 1 pixels, 1 bit, uncompressed
+        Dim Small As String = IO.Path.Combine(Dir(), "small.tif")
+        IO.File.WriteAllBytes(Small, New Byte() {&H49, &H49, 42, 0, 8, 0, 0, 0, 5, 0,
+            &H0, 1, 3, 0, 1, 0, 0, 0, 8, 0, 0, 0, &H1, 1, 3, 0, 1, 0, 0, 0, 1, 0, 0, 0,
+            &H6, 1, 3, 0, 1, 0, 0, 0, 0, 0, 0, 0, &H11, 1, 4, 0, 1, 0, 0, 0, 74, 0, 0, 0,
+            &H17, 1, 4, 0, 1, 0, 0, 0, 1, 0, 0, 0, 0, 0, 0, 0, 0})
+        Dim Code As Integer = Utilities.TiffQuickInfo3(Small)
+        Assert.True(Code > 0)
+        Assert.Contains("1728", Utilities.BadTiffFileMessage(Code))
+        Assert.Contains("1728", SendFax.FaxPageInsert(CoverPage("q.tif", 1), Small, 1, Merged))
+    End Sub
+
+    <Fact>
+    Public Sub FineImageSwitchesToNormalResolutionAndBack()
+        Dim F As cSendFaxForm = Fax4Win.SendFaxForm(), Fine As Integer
+        F.Show()
+        Dim Original As String = CoverPage("fine.tif", 1)
+        F.TiffFileName(0).Text = Original
+        F.CheckCurrTiffFile()
+        Assert.Equal(Fax4WinBasics.ResolutionHighString, F.Resolution.Text)
+        F.Menu_PopUp_Resolution_Change2Low_Click(F._Menu_PopUp_Resolution_Change2Low_1, EventArgs.Empty)
+        Assert.Equal(Fax4WinBasics.ResolutionLowString, F.Resolution.Text)
+        Assert.Equal(1, Pages(F.TiffFileName(0).Text, Fine))
+        Assert.Equal(0, Fine)
+        Assert.Equal(Original, F.TiffFileName(1).Text)
+        F.Menu_PopUp_Resolution_Change2Low_Click(F._Menu_PopUp_Resolution_Change2Low_0, EventArgs.Empty)
+        Assert.Equal(Original, F.TiffFileName(0).Text)
+        Assert.Equal(Fax4WinBasics.ResolutionHighString, F.Resolution.Text)
+        F.TiffFileName(0).Text = ""
+        F.TiffFileName(1).Text = ""
+        F.Hide()
+    End Sub
+
+    <Fact>
+    Public Sub RecipientListSavedAsCsvLoadsBackAsDistributionList()
+        Dim F As cSendFaxForm = Fax4Win.SendFaxForm()
+        F.Show()
+        F.Menu_DropAllRecipients_Click(Nothing, EventArgs.Empty)
+        For Each Number In New String() {"030 1234567", "0049 89 7654321"}
+            F.CallNumber.Text = Number
+            F.CallNumberComment.Text = "Acme Sales"
+            F.AddManual.PerformClick()
+        Next
+        Assert.Equal(2, F.RecipientList.Items.Count)
+        ' what Recipients > Save writes (Menu_SaveDistribution_Click, after its file dialog), plus a bad number
+        Dim Csv As String = IO.Path.Combine(Dir(), "list.csv")
+        Utilities.ListView2File(F.RecipientList.Handle.ToInt32, Csv, 1, ",", 0, 0)
+        IO.File.AppendAllText(Csv, "12,Too short" & vbLf)
+        F.DistriFromFile.LoadFileName(Csv)
+        Assert.Equal(3, F.DistriFromFile.FileListCount)
+        Dim Number1 As String = "", Comment As String = ""
+        Assert.True(F.DistriFromFile.FileListGet(0, Number1, Comment))
+        Assert.Equal("Acme Sales", Comment)
+        Dim Msg As String = ""
+        Assert.Equal(1, Answered(Sub() Msg = F.DistriFromFile.AddAllToRecipientList()))
+        Assert.Contains("The 2 selected numbers were already in the recipient list", Msg)
+        Assert.Contains("is not in the required format", Msg)
+        Assert.Equal(2, F.RecipientList.Items.Count)
+        F.Menu_DropAllRecipients_Click(Nothing, EventArgs.Empty)
+        F.DistriFromFile.ListEmpty()
+        F.Hide()
+    End Sub
+
+    <Fact>
+    Public Sub PersonalBlackListIsImportedSearchedAndSavedInItsFormat()
+        Dim Page As New ProfileBlackList
+        Page.CreateControl()
+        Dim Source As String = IO.Path.Combine(Dir(), "import.txt"), Saved As String = IO.Path.Combine(Dir(), "saved.txt")
+        IO.File.WriteAllText(Source, "# office" & vbCrLf & "Fax Number,Comment,Date" & vbCrLf & "030 1234567,Acme,01.02.2024" & vbCrLf & "089/7654321" & vbCrLf)
+        Assert.Equal(2, Page.BlackList.AddRowsFromFile(Source, False))
+        Assert.Equal(1, Page.Search("acme", True, False, True))
+        Assert.Equal(1, Page.Search("7654", True, False, True))
+        Assert.Equal(0, Page.Search("7654", True, True, True))
+        Assert.Equal(0, Page.BlackList.SaveListToFile(Saved))
+        Dim Today As String = Date.Today.ToString("dd.MM.yyyy")
+        Dim Lines() As String = IO.File.ReadAllLines(Saved)
+        Assert.Equal(4, Lines.Length)
+        Assert.Equal("# office", Lines(0))
+        Assert.StartsWith("Fax Number" & vbTab, Lines(1))
+        Assert.Equal("0301234567" & vbTab & "Acme" & vbTab & "01.02.2024", Lines(2))
+        Assert.Equal("0897654321" & vbTab & Localized.GetLocalized("Fax4Win.BlackList.ClickHereToAdd") & vbTab & Today, Lines(3))
+        Page.BlackList.DropAllRows()
+        Assert.Equal(2, Page.BlackList.AddRowsFromFile(Saved, False))
+        Page.Dispose()
+    End Sub
+End Class
