@@ -8,5 +8,5 @@ PKG=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 cd out
 # The tests keep their settings (Mono's registry files) in a home of their own.
 export HOME="$(mktemp -d)"
-export MONO_REGISTRY_PATH="$HOME/machine-registry"
+export MONO_REGISTRY_PATH="$HOME/machine-registry" XDG_RUNTIME_DIR="$HOME"
 MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono "$PKG/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" Tests.dll -noshadow -parallel none "$@"

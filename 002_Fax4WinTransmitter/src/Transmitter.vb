@@ -23,6 +23,9 @@ Friend Partial Class Transmitter
 		' 6800 twips is about 453 pixels at 96 dpi (15 twips per pixel).
 		Me.Height = VB6.TwipsToPixelsY(6800)
 		FormGeometry(Me)
+		' Set before the window exists: changed later (Load), Mono recreates the window and raises
+		' Load a second time, which then sees its own transmitter tag and exits.
+		Me.ShowInTaskbar = False
 	End Sub
 
 	Private Function getIcon(ByVal iKey As String) As System.Drawing.Icon
@@ -215,9 +218,10 @@ Friend Partial Class Transmitter
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim CloseReason As System.Windows.Forms.CloseReason = eventArgs.CloseReason
         My.Application.Log.WriteEntry(String.Format("Transmitter.Form_QueryUnload(CloseReason={0}) called", System.Enum.GetName(GetType(System.Windows.Forms.CloseReason), eventArgs.CloseReason)))
-        ' A user close only hides the window and minimizes it. Other close reasons go on to
-        ' quiesce the transmit workers and close the form.
-        If CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
+        ' A user close only hides the window and minimizes it, unless an end was asked for
+        ' (EndApplicationAsap: Close() from code also reports UserClosing). Other close reasons
+        ' go on to quiesce the transmit workers and close the form.
+        If CloseReason = System.Windows.Forms.CloseReason.UserClosing And EndApplicationAsap = 0 Then
             Cancel = True
             Me.WindowState = System.Windows.Forms.FormWindowState.Minimized
             Me.Hide()

@@ -131,6 +131,8 @@ Module Xmit
                     SystemTray.ExecCommand(s)
 
                 ElseIf u = "END" Then
+                    ' Marks the close as an end, so Transmitter_FormClosing does not only hide.
+                    EndApplicationAsap = 1
                     Transmitter.Close()
                 Else
                     ' Any message that matches no known prefix is shown to the user instead of

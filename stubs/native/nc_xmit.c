@@ -21,7 +21,6 @@
 extern int nc_xmit_on;            /* nc_ipc.c */
 char *nc_ipc_next_xmit(int *from);
 int WMComSendMessageHWND(const char *text, int hwnd);
-int WMComDestruct(void);
 short fax4WinGetJobs(int step, int (*cb)(void *job), int (*yield)(int), int arg, int y, int w, int d); /* nc_jobs.c */
 
 typedef struct line { struct line *next; char *text; } line;
@@ -29,7 +28,7 @@ static line *head, *tail;
 static pthread_mutex_t lock = PTHREAD_MUTEX_INITIALIZER;
 static pthread_t worker;
 static int running, paused, reload;
-static time_t check_start, end_at;
+static time_t check_start;
 static char *proxy_auth;
 
 static void feed(const char *fmt, ...)
@@ -76,7 +75,7 @@ static void handle(const char *m, int from)
         reply_pause(from);
     }
     else if (!strcasecmp(c, "Query.PauseWorker")) reply_pause(from);
-    else if (!strcasecmp(c, "End")) { feed("END"); if (!end_at) end_at = time(0) + 5; }
+    else if (!strcasecmp(c, "End")) feed("END");
     else if (strcasecmp(c, "Show")) feed("%s", m);   /* unknown: the transmitter shows it */
     /* "Xmit.Show": a native library cannot show the Mono form; nothing is done */
 }
@@ -95,10 +94,6 @@ static void *work(void *unused)
         if (failed) {
             feed("CONNECTION=NONE");
             WMComSendMessageHWND("Fax4Win.XmitConnection=NONE", 0);
-        }
-        if (end_at && time(0) >= end_at) {     /* asked to end, and the program did not close */
-            WMComDestruct();
-            _exit(0);
         }
         usleep(100000);
     }
