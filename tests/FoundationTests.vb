@@ -120,6 +120,7 @@ Public Class FoundationTests
         Finally
             IO.File.Delete(ListFile)
             Profile.SetUsePersonalBlackList(0, Key)
+            Profile.SetPersonalBlackListFileName("", Key)
             Fax4WinBasics.LoadProfile(Key, -1)
         End Try
     End Sub

@@ -299,8 +299,15 @@ L0:
                 ' Alle Einträge an das VisualListView klonen
                 Dim ItemNV As ListViewItem
                 For Each ItemNV In NVListView.Items
-                    Dim ItemVis As ListViewItem = ItemNV.Clone
-                    ' The name, image key and subitem tags of the clone are set explicitly, so key
+                    ' The copy is built from the texts: Mono's Clone leaves the copied subitems owned
+                    ' by the original item, and the JobList then draws none of them.
+                    Dim ItemVis As New ListViewItem(ItemNV.Text)
+                    For i As Integer = 1 To ItemNV.SubItems.Count - 1
+                        ItemVis.SubItems.Add(ItemNV.SubItems.Item(i).Text)
+                    Next
+                    ItemVis.Tag = ItemNV.Tag
+                    ItemVis.ToolTipText = ItemNV.ToolTipText
+                    ' The name, image key and subitem tags of the copy are set explicitly, so key
                     ' lookups in JobList find the copied entries with their icons and paths.
                     ItemVis.Name = ItemNV.Name
                     ItemVis.ImageKey = ItemNV.ImageKey

@@ -110,7 +110,7 @@ calc:
     End Sub
 	
 	''' <summary>
-	''' Called back by GetYears for each stored folder. Year 0 stands for the current week.
+	''' Called back by GetYears for each stored folder. Year 0 stands for the current week and day.
 	''' </summary>
 	Public Sub WeekNumTree_Add(ByVal Year_Renamed As Short, ByVal Week As Short, ByVal Day As Short, Optional ByVal expand As Short = 0)
         Dim nNode As System.Windows.Forms.TreeNode
@@ -120,10 +120,12 @@ calc:
         WeekNumTree_Loaded()
 		
 		If Year_Renamed = 0 Then ' Retrieve Current Week/Year
-            ' tWeek and tYear are filled with the current week and its year.
+            ' tWeek and tYear are filled with the current week and its year. Day becomes today's
+            ' 0-based day of the year, so with days shown the node is today's, not 1 January's.
             GetWeekYear(tYear, tWeek, 0, 1)
             Week = CShort(tWeek)
             Year_Renamed = CShort(tYear)
+            Day = CShort(VB.Now.DayOfYear - 1)
 		End If
 
         ' Creates no node for week 53 when 1 January of that year is in week 52 and today is the
