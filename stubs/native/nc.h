@@ -15,6 +15,7 @@ char *nc_path(const char *p);     /* malloc'd copy of a Windows path with '\\' t
 /* settings store (nc_settings.c), kept in Mono's registry files */
 char *nc_get_setting(const char *section, const char *key, const char *def, int hkey); /* malloc'd */
 int nc_save_setting(const char *section, const char *key, const char *value, int hkey);
+char *nc_slurp(const char *path);  /* malloc'd contents of a file with a terminating 0, NULL if unreadable */
 const char *nc_profile(void);     /* section of the profile faxHubLoadProfile loaded, e.g. "Default Profile" */
 char *nc_reg_dir(int hkey, const char *subkey); /* malloc'd folder of a key in Mono's store, NULL for an
                                   unknown hive; hkey 0 = HKCU; e.g. subkey "SOFTWARE\\Norvato\\X Profile" */

@@ -82,7 +82,7 @@ static char *escape(const char *s)
     return r;
 }
 
-static char *slurp(const char *path, long *len)
+char *nc_slurp(const char *path)
 {
     FILE *f = fopen(path, "rb");
     char *b;
@@ -95,7 +95,6 @@ static char *slurp(const char *path, long *len)
     n = (long)fread(b, 1, n, f);
     b[n] = 0;
     fclose(f);
-    if (len) *len = n;
     return b;
 }
 
@@ -116,7 +115,7 @@ static int load_vals(const char *dir, val_t **v)
     char *path = malloc(strlen(dir) + 12), *b, *p, *e, *c;
     int n = 0;
     sprintf(path, "%s/values.xml", dir);
-    b = slurp(path, 0);
+    b = nc_slurp(path);
     free(path);
     *v = 0;
     for (p = b; p && (p = strstr(p, "<value")); p = e) {
@@ -275,7 +274,7 @@ int getSection(int16_t index, int hkey)
         sprintf(p, "%s/%s", d, e->d_name);
         if (!stat(p, &st) && S_ISDIR(st.st_mode)) {
             strcat(p, "/.name");
-            r = slurp(p, 0);
+            r = nc_slurp(p);
             names = realloc(names, (n + 1) * sizeof *names);
             names[n++] = r && *r ? r : strdup(e->d_name);
             if (r && !*r) free(r);

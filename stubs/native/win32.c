@@ -48,21 +48,6 @@ static char *join(const char *a, const char *b)
     return r;
 }
 
-static char *slurp(const char *path)
-{
-    FILE *f = fopen(path, "rb");
-    char *r;
-    long n;
-    if (!f) return 0;
-    fseek(f, 0, SEEK_END);
-    n = ftell(f);
-    rewind(f);
-    r = calloc(n + 1, 1);
-    if (fread(r, 1, n, f) != (size_t)n) r[0] = 0;
-    fclose(f);
-    return r;
-}
-
 /* copies s into buf of n chars; returns its length, or the size needed (with the terminator) */
 static int fill(char *buf, int n, const char *s)
 {
@@ -287,7 +272,7 @@ int GetCurrentDirectoryA(int n, char *buf)
 int GetPrivateProfileStringW(const char *sec, const char *key, const char *def, char *ret, int size,
                              const char *file)
 {
-    char *p = nc_path(file), *text = slurp(p), *line, *save = 0, *v, *e;
+    char *p = nc_path(file), *text = nc_slurp(p), *line, *save = 0, *v, *e;
     const char *val = def ? def : "";
     int in = 0, n = 0, chars = 0;
     for (line = text ? strtok_r(text, "\r\n", &save) : 0; line; line = strtok_r(0, "\r\n", &save)) {
@@ -392,7 +377,7 @@ int RegCloseKey(int h) { nc_release(h); return 0; }
 /* the default value of a key (REG_SZ), Windows' size rules (234 = ERROR_MORE_DATA) */
 int RegQueryValueA(int h, const char *sub, char *buf, int *cb)
 {
-    char *d = keydir(h, sub), *f = join(d, "values.xml"), *x = slurp(f), *e, *s = defentry(x, &e);
+    char *d = keydir(h, sub), *f = join(d, "values.xml"), *x = nc_slurp(f), *e, *s = defentry(x, &e);
     char *v = "", *o, *i;
     int r = 0;
     if (s && (s = strchr(s, '>'))[-1] != '/' && (e = strstr(s, "</value>"))) {
@@ -428,7 +413,7 @@ int RegSetValueA(int h, const char *sub, int type, const char *data, int cb)
     FILE *o;
     if (type != 1) { free(d); free(f); return 87; }
     mkdirs(d);
-    x = slurp(f);
+    x = nc_slurp(f);
     if ((s = defentry(x, &e))) memmove(s, e, strlen(e) + 1);
     s = x ? strstr(x, "</values>") : 0;
     if (!(o = fopen(f, "w"))) { free(d); free(f); free(x); return 5; }
