@@ -322,13 +322,13 @@ Friend Class ProfileAdvanced
 			On Error Resume Next
 			If Index = 0 Then
 				FaxHeader.ReadOnly = False
-				' These are OLE system colours: the window background when editable, and a grey
-				' control shade when read-only.
-				FaxHeader.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+				' The window background when editable, and a grey control shade when read-only
+				' (named, as Mono's FromOle does not resolve OLE system colours).
+				FaxHeader.BackColor = System.Drawing.SystemColors.Window
 				FaxHeader.Focus()
 			Else
 				FaxHeader.ReadOnly = True
-				FaxHeader.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000016)
+				FaxHeader.BackColor = System.Drawing.SystemColors.ControlLight
 			End If
 			Fax4Win.Profiles.Changed()
 		End If
@@ -468,10 +468,10 @@ Friend Class ProfileAdvanced
 		If Not IsInitializing Then
 			If UseAreaCode.CheckState Then
 				AreaCode.ReadOnly = False
-				AreaCode.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+				AreaCode.BackColor = System.Drawing.SystemColors.Window
 			Else
 				AreaCode.ReadOnly = True
-				AreaCode.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000016)
+				AreaCode.BackColor = System.Drawing.SystemColors.ControlLight
 			End If
 			Fax4Win.Profiles.Changed()
 		End If

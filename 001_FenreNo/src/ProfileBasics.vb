@@ -63,10 +63,11 @@ Friend Class ProfileBasics
 			DirectoryName(index).SelectionStart = Len(DirectoryName(index).Text)
             DirectoryName(index).ReadOnly = CurrReadOnly
 			If DirectoryName(index).ReadOnly Then
-                ' Read-only folder boxes get a different background from editable ones.
-                DirectoryName(index).BackColor = System.Drawing.ColorTranslator.FromOle(CType(-2147483626, Integer))
+                ' Read-only folder boxes get a different background from editable ones. The system
+                ' colours are named, as Mono's FromOle does not resolve OLE system colours.
+                DirectoryName(index).BackColor = System.Drawing.SystemColors.ControlLight
 			Else
-                DirectoryName(index).BackColor = System.Drawing.ColorTranslator.FromOle(CType(-2147483643, Integer))
+                DirectoryName(index).BackColor = System.Drawing.SystemColors.Window
 			End If
             SelectDirButton(index).Enabled = Not CurrReadOnly
         Next index

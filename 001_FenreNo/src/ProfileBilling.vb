@@ -49,8 +49,7 @@ Friend Class ProfileBilling
         ' The raw CheckState is stored, so Indeterminate is saved as 2. ReadValues casts it
         ' straight back.
         Profile.SetUseBillingCode(CShort(UseBillingCode.CheckState), ProfileKey)
-        ' CShort(True) is -1 in VB, so "mandatory" is stored as -1 or 0. ReadValues treats any
-        ' nonzero value as checked.
+        ' CShort(True) is -1 in VB; SetMandatoryBillingCode stores any nonzero value as 1.
         Profile.SetMandatoryBillingCode(CShort(CBool(MandatoryBillingCode.Checked)), ProfileKey)
         Profile.SetBillingCodeHistoryLen(CShort(CountUpDown.Value), ProfileKey)
         Profile.SetDefaultBillingCode(DefaultBillingCode.Text, ProfileKey)
@@ -77,17 +76,18 @@ Friend Class ProfileBilling
     Private Sub ShowBillingCode_Grayed()
         Dim temp_grayed As Boolean
 
-        Dim tempSysColour As Integer
+        ' The system colours are named, as Mono's FromOle does not resolve OLE system colours.
+        Dim tempSysColour As System.Drawing.Color
 
         If ShowBillingCode.CheckState = CheckState.Checked Then
             temp_grayed = False
-            tempSysColour = -2147483630
+            tempSysColour = System.Drawing.SystemColors.ControlText
         Else
             temp_grayed = True
-            tempSysColour = -2147483631
+            tempSysColour = System.Drawing.SystemColors.GrayText
         End If
-        BillingLabel.Item(CShort(2)).ForeColor = System.Drawing.ColorTranslator.FromOle(tempSysColour)
-        BillingLabel.Item(CShort(3)).ForeColor = System.Drawing.ColorTranslator.FromOle(tempSysColour)
+        BillingLabel.Item(CShort(2)).ForeColor = tempSysColour
+        BillingLabel.Item(CShort(3)).ForeColor = tempSysColour
         CountUpDown.Enabled = Not temp_grayed
 
         ' Mandatory follows UseBillingCode, not Show.
@@ -108,14 +108,14 @@ Friend Class ProfileBilling
         ' enabled states below are still applied.
         On Error Resume Next
         Dim temp_grayed As Boolean
-        Dim tempSysColour As Integer
-        Dim tempSysColourBackground As Integer
+        Dim tempSysColour As System.Drawing.Color
+        Dim tempSysColourBackground As System.Drawing.Color
 
         ' Both Checked and Indeterminate count as on.
         If UseBillingCode.CheckState Then
             temp_grayed = False
-            tempSysColour = -2147483630
-            tempSysColourBackground = -2147483643
+            tempSysColour = System.Drawing.SystemColors.ControlText
+            tempSysColourBackground = System.Drawing.SystemColors.Window
 
             ' The user cannot set Show while its box is not visible, so it is forced on here. This
             ' can override the value ReadValues loaded.
@@ -129,13 +129,13 @@ Friend Class ProfileBilling
             ' changed unless IsInitializing is set.
             ShowBillingCode.CheckState = System.Windows.Forms.CheckState.Unchecked
             temp_grayed = True
-            tempSysColour = -2147483631
-            tempSysColourBackground = -2147483637
+            tempSysColour = System.Drawing.SystemColors.GrayText
+            tempSysColourBackground = System.Drawing.SystemColors.InactiveBorder
         End If
 
-        DefaultBillingCode.BackColor = System.Drawing.ColorTranslator.FromOle(tempSysColourBackground)
-        DefaultBillingCode.ForeColor = System.Drawing.ColorTranslator.FromOle(tempSysColour)
-        BillingLabel.Item(CShort(0)).ForeColor = System.Drawing.ColorTranslator.FromOle(tempSysColour)
+        DefaultBillingCode.BackColor = tempSysColourBackground
+        DefaultBillingCode.ForeColor = tempSysColour
+        BillingLabel.Item(CShort(0)).ForeColor = tempSysColour
 
 
         ShowBillingCode.Enabled = Not temp_grayed

@@ -56,9 +56,9 @@ Friend Class ProfileFrontPage
         ' flag, so the dialog cannot change a locked folder.
         FrontPageDir.ReadOnly = (1 = Profile.FrontPageDirNameReadOnly(ProfileKey))
         If FrontPageDir.ReadOnly Then
-            FrontPageDir.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483626)
+            FrontPageDir.BackColor = System.Drawing.SystemColors.ControlLight
         Else
-            FrontPageDir.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483643)
+            FrontPageDir.BackColor = System.Drawing.SystemColors.Window
         End If
         ButtonSelectDir.Enabled = Not FrontPageDir.ReadOnly
         FrontPageDir.Text = Profile.FrontPageDir(ProfileKey)

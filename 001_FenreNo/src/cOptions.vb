@@ -133,8 +133,9 @@ ERR_fillLangCombo:
         Proxy.Text = RegGetSetting("Server Connection", "Proxy:Port", "", 0)
         ' Proxy and port are stored together as "host:port" and split at the first colon. Example:
         ' "proxy.local:8080" gives Pos 12, host "proxy.local", port "8080". No colon, a leading
-        ' colon or a trailing colon clears both boxes.
-        If ProxyPort.Visible Then
+        ' colon or a trailing colon clears both boxes. The constructor loads before the form is
+        ' shown, when Visible is False for every control, so the value is split then too.
+        If ProxyPort.Visible Or Not Me.Visible Then
             'HKCU
             Pos = InStr(1, Proxy.Text, ":")
             If Pos <= 1 Or Pos = Len(Proxy.Text) Then
@@ -148,7 +149,7 @@ ERR_fillLangCombo:
 
         WindowsProxyPort.Text = ""
         WindowsProxy.Text = GetProxySetting("https", "faxserver.example")
-        If WindowsProxyPort.Visible Then
+        If WindowsProxyPort.Visible Or Not Me.Visible Then
             ' A value starting with "<" is shown unsplit. Only a well-formed host:port enables
             ' _HttpsProxy_1 here, and this code never disables it.
             If VB.Left(WindowsProxy.Text, 1) = "<" Then

@@ -216,29 +216,49 @@ static int is_profile(const char *s)
     return l >= 8 && !strcasecmp(s + l - 8, " Profile");
 }
 
+#define KEEP "Keep at HKEY_CURRENT_USER"
+
+/* hkey 0: the hive a value lives in. A profile lives in HKCU unless its KEEP flag (HKCU, else HKLM)
+ * is 0, then in HKLM; that flag itself and all other sections live in HKCU. */
+static int home(const char *section, const char *key)
+{
+    char k[1024], *keep;
+    int h = HKCU;
+    if (!section || !is_profile(section) || !strcasecmp(key, KEEP)) return HKCU;
+    sect_key(section, k);
+    if (!(keep = reg_read(HKCU, k, KEEP)) || !*keep) { free(keep); keep = reg_read(HKLM, k, KEEP); }
+    if (keep && *keep && !atoi(keep)) h = HKLM;
+    free(keep);
+    return h;
+}
+
+/* hkey 0 reads the value's own hive first, then the other one */
 char *nc_get_setting(const char *section, const char *key, const char *def, int hkey)
 {
     char k[1024], *r;
+    int h = hkey ? hkey : home(section, key);
     sect_key(section, k);
-    r = reg_read(hkey ? hkey : (int)HKCU, k, key);
-    if (!r && !hkey) r = reg_read(HKLM, k, key);
+    r = reg_read(h, k, key);
+    if (!r && !hkey) r = reg_read(h == (int)HKCU ? HKLM : HKCU, k, key);
     return r ? r : strdup(def ? def : "");
 }
 
-/* hkey 0: a profile lives in HKCU unless its "Keep at HKEY_CURRENT_USER" is 0 (then HKLM);
- * that flag itself and all other sections are written to HKCU. */
+/* A profile written without a KEEP flag gets one, as Profile.ProfileExisting reads it: 0 (public)
+ * when HKLM holds its CSID, else 1. */
 int nc_save_setting(const char *section, const char *key, const char *value, int hkey)
 {
-    char k[1024], *keep;
-    if (!hkey) {
-        hkey = HKCU;
-        if (section && is_profile(section) && strcasecmp(key, "Keep at HKEY_CURRENT_USER")) {
-            keep = nc_get_setting(section, "Keep at HKEY_CURRENT_USER", "1", 0);
-            if (!atoi(keep)) hkey = HKLM;
-            free(keep);
+    char k[1024], *keep, *csid;
+    sect_key(section, k);
+    if (!hkey && section && is_profile(section) && strcasecmp(key, KEEP)) {
+        keep = nc_get_setting(section, KEEP, "", 0);
+        if (!*keep) {
+            csid = reg_read(HKLM, k, "CSID");
+            reg_write(HKCU, k, KEEP, csid && *csid ? "0" : "1");
+            free(csid);
         }
+        free(keep);
     }
-    return reg_write(hkey, sect_key(section, k), key, value);
+    return reg_write(hkey ? hkey : home(section, key), k, key, value);
 }
 
 int16_t regInit(const char *appl)
