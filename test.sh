@@ -9,4 +9,4 @@ cd out
 # The tests keep their settings (Mono's registry files) in a home of their own.
 export HOME="$(mktemp -d)"
 export MONO_REGISTRY_PATH="$HOME/machine-registry" XDG_RUNTIME_DIR="$HOME"
-MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono "$PKG/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" Tests.dll -noshadow -parallel none "$@"
+MONO_IOMAP=all xvfb-run -a -n $(($$ % 500 + 100)) -s "-screen 0 1280x1024x24" mono "$PKG/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" Tests.dll -noshadow -parallel none "$@"
