@@ -15,6 +15,8 @@ char *nc_path(const char *p);     /* malloc'd copy of a Windows path with '\\' t
 /* settings store (nc_settings.c), kept in Mono's registry files */
 char *nc_get_setting(const char *section, const char *key, const char *def, int hkey); /* malloc'd */
 int nc_save_setting(const char *section, const char *key, const char *value, int hkey);
+char *nc_dir_read(const char *dir, const char *name);  /* value of a key folder in Mono's store, malloc'd, NULL if absent */
+int nc_dir_write(const char *dir, const char *name, const char *value); /* sets a string value, 0 ok, -1 not writable */
 char *nc_slurp(const char *path);  /* malloc'd contents of a file with a terminating 0, NULL if unreadable */
 const char *nc_profile(void);     /* section of the profile faxHubLoadProfile loaded, e.g. "Default Profile" */
 char *nc_reg_dir(int hkey, const char *subkey); /* malloc'd folder of a key in Mono's store, NULL for an

@@ -146,34 +146,26 @@ static void mkdirs(char *d)
     mkdir(d, 0755);
 }
 
-/* value `name` of key `key` (e.g. "Software\\Norvato\\Options") in a hive: malloc'd, NULL if absent */
-static char *reg_read(int hkey, const char *key, const char *name)
+/* value `name` in the key folder `dir`: malloc'd, NULL if absent */
+char *nc_dir_read(const char *dir, const char *name)
 {
-    char *d = nc_reg_dir(hkey, key), *r = 0;
+    char *r = 0;
     val_t *v;
-    int n, i;
-    if (!d) return 0;
-    n = load_vals(d, &v);
+    int n = load_vals(dir, &v), i;
     for (i = 0; i < n && !r; i++)
         if (!strcasecmp(v[i].name, name)) r = unescape(v[i].raw, strlen(v[i].raw));
     free_vals(v, n);
-    free(d);
     return r;
 }
 
-static int reg_write(int hkey, const char *key, const char *name, const char *value)
+/* sets value `name` in the key folder `dir` (made if missing) as a string; 0 ok, -1 not writable */
+int nc_dir_write(const char *dir, const char *name, const char *value)
 {
-    char *d = nc_reg_dir(hkey, key), *p, *t, *e;
-    const char *leaf = strrchr(key, '\\');
+    char *d = strdup(dir), *p = malloc(strlen(dir) + 24), *t = malloc(strlen(dir) + 40), *e;
     val_t *v;
     int n, i, rc = -1;
     FILE *f;
-    if (!d) return -1;
     mkdirs(d);
-    p = malloc(strlen(d) + 24);
-    t = malloc(strlen(d) + 40);
-    sprintf(p, "%s/.name", d);
-    if (access(p, F_OK) && (f = fopen(p, "w"))) { fputs(leaf ? leaf + 1 : key, f); fclose(f); }
     n = load_vals(d, &v);
     for (i = 0; i < n && strcasecmp(v[i].name, name); i++) ;
     if (i == n) { v = realloc(v, ++n * sizeof *v); v[i].name = strdup(name); v[i].type = v[i].raw = 0; }
@@ -198,6 +190,33 @@ static int reg_write(int hkey, const char *key, const char *name, const char *va
     free(d);
     free(p);
     free(t);
+    return rc;
+}
+
+/* value `name` of key `key` (e.g. "Software\\Norvato\\Options") in a hive: malloc'd, NULL if absent */
+static char *reg_read(int hkey, const char *key, const char *name)
+{
+    char *d = nc_reg_dir(hkey, key), *r;
+    if (!d) return 0;
+    r = nc_dir_read(d, name);
+    free(d);
+    return r;
+}
+
+static int reg_write(int hkey, const char *key, const char *name, const char *value)
+{
+    char *d = nc_reg_dir(hkey, key), *p;
+    const char *leaf = strrchr(key, '\\');
+    int rc;
+    FILE *f;
+    if (!d) return -1;
+    mkdirs(d);
+    p = malloc(strlen(d) + 24);
+    sprintf(p, "%s/.name", d);
+    if (access(p, F_OK) && (f = fopen(p, "w"))) { fputs(leaf ? leaf + 1 : key, f); fclose(f); }
+    rc = nc_dir_write(d, name, value);
+    free(d);
+    free(p);
     return rc;
 }
 

@@ -353,15 +353,6 @@ static char *keydir(int h, const char *sub)
 }
 
 /* the default (unnamed) value's entry in values.xml: start, and *end just past it */
-static char *defentry(char *x, char **end)
-{
-    char *s = x ? strstr(x, "<value name=\"\"") : 0, *e;
-    if (!s || !(e = strchr(s, '>'))) return 0;
-    e = e[-1] == '/' ? e + 1 : strstr(e, "</value>") ? strstr(e, "</value>") + 8 : e + 1;
-    *end = e + (*e == '\n');
-    return s;
-}
-
 /* Keys without a folder count as present and empty: Mono makes the folder on the first write. */
 int RegOpenKeyExA(int hkey, const char *sub, int opt, int sam, int *res)
 {
@@ -377,60 +368,23 @@ int RegCloseKey(int h) { nc_release(h); return 0; }
 /* the default value of a key (REG_SZ), Windows' size rules (234 = ERROR_MORE_DATA) */
 int RegQueryValueA(int h, const char *sub, char *buf, int *cb)
 {
-    char *d = keydir(h, sub), *f = join(d, "values.xml"), *x = nc_slurp(f), *e, *s = defentry(x, &e);
-    char *v = "", *o, *i;
+    char *d = keydir(h, sub), *x = d ? nc_dir_read(d, "") : 0;
+    const char *v = x ? x : "";
     int r = 0;
-    if (s && (s = strchr(s, '>'))[-1] != '/' && (e = strstr(s, "</value>"))) {
-        *e = 0;
-        for (v = o = i = s + 1; *i; *o++ = *i++)
-            if (*i == '&') {
-                static const char *ent[] = { "&amp;&", "&lt;<", "&gt;>", "&quot;\"", "&apos;'" };
-                size_t j, l;
-                for (j = 0; j < 5; j++)
-                    if (!strncmp(i, ent[j], l = strlen(ent[j]) - 1)) { i += l - 1; *i = ent[j][l]; break; }
-            }
-        *o = 0;
-    }
     if (buf && *cb < (int)strlen(v) + 1) r = 234;
     else if (buf) strcpy(buf, v);
     *cb = strlen(v) + 1;
-    free(d); free(f); free(x);
+    free(d); free(x);
     return r;
-}
-
-static void mkdirs(char *d)
-{
-    char *c;
-    for (c = d + 1; *c; c++)
-        if (*c == '/') { *c = 0; mkdir(d, 0777); *c = '/'; }
-    mkdir(d, 0777);
 }
 
 /* sets the default value of a key, creating the key; 5 (access denied) if the store is not writable */
 int RegSetValueA(int h, const char *sub, int type, const char *data, int cb)
 {
-    char *d = keydir(h, sub), *f = join(d, "values.xml"), *x, *s, *e;
-    FILE *o;
-    if (type != 1) { free(d); free(f); return 87; }
-    mkdirs(d);
-    x = nc_slurp(f);
-    if ((s = defentry(x, &e))) memmove(s, e, strlen(e) + 1);
-    s = x ? strstr(x, "</values>") : 0;
-    if (!(o = fopen(f, "w"))) { free(d); free(f); free(x); return 5; }
-    if (s) fwrite(x, 1, s - x, o);
-    else fputs("<values>\n", o);
-    fputs("<value name=\"\"\ntype=\"string\">", o);
-    for (; *data; data++)
-        if (*data == '&') fputs("&amp;", o);
-        else if (*data == '<') fputs("&lt;", o);
-        else if (*data == '>') fputs("&gt;", o);
-        else if (*data == '"') fputs("&quot;", o);
-        else fputc(*data, o);
-    fputs("</value>\n", o);
-    fputs(s ? s : "</values>\n", o);
-    fclose(o);
-    free(d); free(f); free(x);
-    return 0;
+    char *d = keydir(h, sub);
+    int r = type != 1 ? 87 : d && !nc_dir_write(d, "", data) ? 0 : 5;
+    free(d);
+    return r;
 }
 
 /* deletes a key's folder; like Windows, a key that still has subkeys is refused (5) */
