@@ -11,6 +11,7 @@ int nc_str(const char *s);        /* a new handle holding a copy of s (0 for NUL
 const char *nc_cstr(int h);       /* the string of a handle, "" for 0 or an unknown handle */
 void nc_release(int h);           /* frees the memory of a handle; 0 and unknown handles are ignored */
 char *nc_path(const char *p);     /* malloc'd copy of a Windows path with '\\' turned into '/' */
+void nc_mkdirs(const char *d);    /* makes a folder with its missing parents */
 
 /* settings store (nc_settings.c), kept in Mono's registry files */
 char *nc_get_setting(const char *section, const char *key, const char *def, int hkey); /* malloc'd */

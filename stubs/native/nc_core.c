@@ -3,6 +3,7 @@
 #include <pthread.h>
 #include <stdlib.h>
 #include <string.h>
+#include <sys/stat.h>
 #include "nc.h"
 
 static void **table;
@@ -59,6 +60,14 @@ char *nc_path(const char *p)
     char *r = strdup(p ? p : ""), *c;
     for (c = r; *c; c++) if (*c == '\\') *c = '/';
     return r;
+}
+
+void nc_mkdirs(const char *d)
+{
+    char *p = strdup(d), *s;
+    for (s = p + 1; (s = strchr(s, '/')); *s++ = '/') { *s = 0; mkdir(p, 0777); }
+    mkdir(p, 0777);
+    free(p);
 }
 
 int mystrlen(int h) { return (int)strlen(nc_cstr(h)); }

@@ -66,14 +66,6 @@ static void report(errcb e, const char *fmt, ...)
     h = nc_str(m); e(30, h); nc_release(h);
 }
 
-static void mkdirs(const char *d)
-{
-    char p[1100], *s;
-    snprintf(p, sizeof p, "%s", d);
-    for (s = p + 1; (s = strchr(s, '/')); *s++ = '/') { *s = 0; mkdir(p, 0777); }
-    mkdir(p, 0777);
-}
-
 /* the archive's year, week and day of year of t (0 = now): January days before ISO week 1 are
  * week 0 and December days in the next year's week 1 are week 53, so a day stays in its year */
 static void wyd(time_t t, int *y, int *w, int *d)
@@ -170,7 +162,7 @@ static void prune(J *j)  /* drops emptied archive day, week and year folders */
 static void move(J *j, int step, time_t t)
 {
     char a[1200], b[1200], d[1024]; int i;
-    boxdir(d, step, t); mkdirs(d);
+    boxdir(d, step, t); nc_mkdirs(d);
     for (i = 0; i < 4; i++) { fpath(a, j, ext[i]); snprintf(b, sizeof b, "%s/job-%s.%s", d, j->id, ext[i]); rename(a, b); }
     prune(j);
     snprintf(j->dir, sizeof j->dir, "%s", d); j->step = step;
@@ -268,7 +260,7 @@ int fax4winCreateJob(JobParameter *p, jobcb cb, weekcb wcb, errcb e)
     memset(&j, 0, sizeof j);
     snprintf(j.id, sizeof j.id, "%04d%02d%02d-%02d%02d%02d-%d-%d", tm.tm_year + 1900, tm.tm_mon + 1,
              tm.tm_mday, tm.tm_hour, tm.tm_min, tm.tm_sec, (int)getpid(), ++seq);
-    boxdir(j.dir, 1, 0); mkdirs(j.dir); j.step = 1;
+    boxdir(j.dir, 1, 0); nc_mkdirs(j.dir); j.step = 1;
     if (!(in = fopen(src, "rb"))) report(e, "The fax image %s cannot be read.", src);
     else if (*dist && !(g = gzopen(dist, "rb"))) report(e, "The recipient list %s cannot be read.", dist);
     else if (!(out = fopen(fpath(a, &j, "tif"), "wb"))) report(e, "The job cannot be stored in %s.", j.dir);

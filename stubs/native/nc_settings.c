@@ -139,13 +139,6 @@ static void free_vals(val_t *v, int n)
     free(v);
 }
 
-static void mkdirs(char *d)
-{
-    char *c;
-    for (c = d + 1; *c; c++) if (*c == '/') { *c = 0; mkdir(d, 0755); *c = '/'; }
-    mkdir(d, 0755);
-}
-
 /* value `name` in the key folder `dir`: malloc'd, NULL if absent */
 char *nc_dir_read(const char *dir, const char *name)
 {
@@ -161,11 +154,12 @@ char *nc_dir_read(const char *dir, const char *name)
 /* sets value `name` in the key folder `dir` (made if missing) as a string; 0 ok, -1 not writable */
 int nc_dir_write(const char *dir, const char *name, const char *value)
 {
-    char *d = strdup(dir), *p = malloc(strlen(dir) + 24), *t = malloc(strlen(dir) + 40), *e;
+    const char *d = dir;
+    char *p = malloc(strlen(dir) + 24), *t = malloc(strlen(dir) + 40), *e;
     val_t *v;
     int n, i, rc = -1;
     FILE *f;
-    mkdirs(d);
+    nc_mkdirs(d);
     n = load_vals(d, &v);
     for (i = 0; i < n && strcasecmp(v[i].name, name); i++) ;
     if (i == n) { v = realloc(v, ++n * sizeof *v); v[i].name = strdup(name); v[i].type = v[i].raw = 0; }
@@ -187,7 +181,6 @@ int nc_dir_write(const char *dir, const char *name, const char *value)
         if (rc) unlink(t);
     }
     free_vals(v, n);
-    free(d);
     free(p);
     free(t);
     return rc;
@@ -210,7 +203,7 @@ static int reg_write(int hkey, const char *key, const char *name, const char *va
     int rc;
     FILE *f;
     if (!d) return -1;
-    mkdirs(d);
+    nc_mkdirs(d);
     p = malloc(strlen(d) + 24);
     sprintf(p, "%s/.name", d);
     if (access(p, F_OK) && (f = fopen(p, "w"))) { fputs(leaf ? leaf + 1 : key, f); fclose(f); }
