@@ -2,21 +2,28 @@
 ''' The jobs of the job store, the main window's job list and date tree, the report window and the
 ''' command line, run through the program's own code (SendFax, cSendFaxForm, cFaxView, Fax4Win,
 ''' WeekNumTree, Report). Each test gets a fresh archive folder under HOME; message boxes are
-''' answered by a timer, which records their texts.
+''' answered by a timer, which records their texts, and file dialogs get the name SaveAs.
 ''' </summary>
 Public Class JobsTests
     Implements IDisposable
     Private Shared Started As Boolean
     Private Shared Boxes As New List(Of String)
     Private Shared Answer As DialogResult = DialogResult.Yes
+    Private Shared SaveAs As String
     Private Shared WithEvents Closer As Timer
 
     Private Shared Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
+        Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
             Dim f As Form = Application.OpenForms(i)
             If f.GetType.Name = "MessageBoxForm" Then
-                Boxes.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                Boxes.Add(CStr(f.GetType.GetField("msgbox_text", Hidden).GetValue(f)))
                 f.DialogResult = Answer
+            ElseIf f.GetType.Name = "DialogForm" Then
+                ' Mono's file dialog: SaveAs typed as the file name, then its Save button.
+                Dim Dialog As Object = f.GetType.GetField("owner", Hidden).GetValue(f)
+                DirectCast(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(Dialog), ComboBox).Text = SaveAs
+                DirectCast(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(Dialog), Button).PerformClick()
             End If
         Next
     End Sub
@@ -102,6 +109,26 @@ Public Class JobsTests
             .Close()
         End With
         Assert.Empty(Boxes)
+    End Sub
+
+    <Fact>
+    Public Sub ExportedReportRowsHaveAFieldUnderEachHeading()
+        Dim Dir As String = NewArchive()
+        Dim Id As String = SaveDraft(NewTif(Dir))
+        ' Cancelled, the job is archived, and its report may be saved.
+        Assert.True(Fax4Win.Set2bCancelled(Id, AddressOf JobListUtils.UpdateJob) >= JobStateCompleted)
+        Report.Report_ShowJob(Id)
+        With ReportForm()
+            SaveAs = IO.Path.Combine(Dir, "report.txt")
+            .Menu_SaveReportAll_Click(Nothing, Nothing)
+            Dim Lines() As String = IO.File.ReadAllLines(SaveAs)
+            Dim Heads() As String = Split(Lines(0), vbTab), Row() As String = Split(Lines(1), vbTab)
+            Dim FaxId As ColumnHeader = .FinalReport.Columns(.FinalReport.Columns.Count - 1)
+            Assert.Equal(Heads.Length, Row.Length)
+            Assert.Equal(.FinalReport.Items(0).SubItems(FaxId.Index).Text, Row(Array.IndexOf(Heads, FaxId.Text)))
+            Assert.Equal(Id, Row(Row.Length - 1))
+            .Close()
+        End With
     End Sub
 
     <Fact>

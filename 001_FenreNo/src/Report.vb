@@ -96,8 +96,10 @@ Module Report
                 .FinalReport.BeginUpdate()
                 .FinalReport.Items.Clear()
                 File2ListView(.FinalReport.Handle.ToInt32, .ReportFileName.Text, 0, 9, 0, 0)
+                ' Each row gets one sub-item past the columns, which the export leaves out
+                ' (cReportForm.SaveReportFromList).
                 For Each Item In .FinalReport.Items
-                    Do While Item.SubItems.Count < 8
+                    Do While Item.SubItems.Count < 9
                         Item.SubItems.Add("")
                     Loop
                     Item.SubItems.Insert(.RF_CH_Billing.Index, New ListViewItem.ListViewSubItem(Item, .BillingCode.Text))
