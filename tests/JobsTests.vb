@@ -132,6 +132,25 @@ Public Class JobsTests
     End Sub
 
     <Fact>
+    Public Sub ClosingTheSendWindowAsksWhileAJobIsSetUp()
+        Dim Tif As String = NewTif(NewArchive())
+        Assert.True(SendFax.SendFaxForm_NewJob("""" & Tif & """"))
+        SendFaxForm.JobId.Text = "" ' as in a new window: the tests reuse one, whose last job was sent
+        ' The test keeps the window in any case: a closed one would end the process here.
+        Dim Keep As FormClosingEventHandler = Sub(s, e) e.Cancel = True
+        AddHandler SendFaxForm.FormClosing, Keep
+        Answer = DialogResult.No
+        Try
+            SendFaxForm.Close()
+        Finally
+            RemoveHandler SendFaxForm.FormClosing, Keep
+        End Try
+        Assert.Equal({Localized.GetLocalized("Fax4Win.SendFax.CancelJob.Msg", "%1", "%2", "%3")}, Boxes)
+        Assert.True(IO.File.Exists(Tif))
+        SendFaxForm.TiffFileName(0).Text = ""
+    End Sub
+
+    <Fact>
     Public Sub ReleaseCancelAndDeleteFollowTheFolderRules()
         Dim Id As String = SaveDraft(NewTif(NewArchive()))
         Show(DraftsBoxKey) : MarkOnly(Id)

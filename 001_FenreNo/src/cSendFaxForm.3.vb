@@ -159,9 +159,9 @@ L0:
         If Fax4Win.Options().Visible Then Fax4Win.Options().Close()
 
         Dim Msg As String
-        ' Among the CloseReason values, only None and WindowsShutDown are less than or equal to
-        ' WindowsShutDown, so only those two reasons reach the serial-fax and unsent-job checks.
-        If UnloadMode <= CloseReason.WindowsShutDown Then
+        ' The close box, Esc and Close() in code (VB6's QueryUnload modes 0 and 1) all arrive as
+        ' UserClosing; only they reach the serial-fax and unsent-job checks.
+        If UnloadMode = CloseReason.UserClosing Then
             ' Serial-fax processing closes the form without asking.
             If ProcessingSerienFax Then
                 Cancel = False
