@@ -42,6 +42,8 @@ Public Class WindowsTests
         Dim Send = Fax4Win.SendFaxForm()
         Try
             CheckShown(Send, "SendFrame", "ManualFrame", "TabSheetSrcNumbers", "RecipientsFrame", "SendFaxButton")
+            ' The toolbar has no case for these two; their jobs stand in the menus.
+            Assert.False(Send.TB_SaveImage.Available Or Send.TB_AttachImage.Available)
             For Each Page As TabPage In Send.TabSheetSrcNumbers.TabPages
                 Send.TabSheetSrcNumbers.SelectedTab = Page
                 CheckShown(Send, Page.Name, "FileList")

@@ -583,7 +583,7 @@ L0:
 #End Region
 #Region "Toolbar_ButtonClick"
     Private Sub Toolbar_ButtonClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TB_ShowArchive.Click, TBB_02_Splitter1.Click, TB_ShowImage.Click, TB_SaveImage.Click, TB_AttachImage.Click, TBB_06_Splitter2.Click, TB_LoadDistribution.Click, TBB_08_Splitter3.Click, TB_SaveDistribution.Click, TB_DropRecipient.Click, TB_DropAllRecipients.Click, TBB_12_Splitter4.Click, TB_GotoBlackList.Click
-        ' Splitters, Save Image and Attach Image have no case here and do nothing in this handler.
+        ' Splitters, Save Image and Attach Image have no case here; the resources hide those two.
         Select Case DirectCast(eventSender, System.Windows.Forms.ToolStripItem).Name
             Case "TB_ShowArchive"
                 Menu_ShowArchive_Click(Menu_ShowArchive, New System.EventArgs())
