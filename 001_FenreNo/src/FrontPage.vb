@@ -175,9 +175,9 @@ Friend Module FrontPage
                         ActReplacement = 0
 
                         For i = LBound(Replacements) To UBound(Replacements)
-                            ' RTF ignores raw line breaks, so a CRLF in a value becomes the \line
-                            ' control word.
-                            StrNew = Replace(Replacements(i).Replace, vbCrLf, "\line ")
+                            ' RTF ignores raw line breaks, so a CRLF in a value, or the LF of
+                            ' Mono's TextBox, becomes the \line control word.
+                            StrNew = Replace(Replace(Replacements(i).Replace, vbCrLf, "\line "), vbLf, "\line ")
 
                             AllOldReplacements = GetAllLocalized(Replacements(i).Pattern)
 
