@@ -175,6 +175,26 @@ Public Class ProfilesTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub BlackListSearchHandsTheProfilesDialogBack()
+        Dim P As cProfiles = Fax4Win.Profiles()
+        P.ReadValues()
+        P.Show()
+        Dim Page As ProfileBlackList = P.TabProfileBlackList
+        Try
+            P.TabStrip.SelectedTab = P.Tab_Blacklist
+            Page.BlackList.AddRow("0891234567", "Acme")
+            FenreNo.My.MyProject.Forms.SearchForm.Pattern.Text = "0891"
+            ' The search dialog finds the row, says so and hides itself.
+            Assert.Single(Answering("OK", Sub() Answering("Search", Sub() Page.SearchRow.PerformClick())))
+            Assert.False(FenreNo.My.MyProject.Forms.SearchForm.Visible)
+            Assert.True(P.Enabled)
+        Finally
+            Page.BlackList.DropAllRows()
+            P.Hide()
+        End Try
+    End Sub
+
     ''' <summary>A key typed into Box: its KeyPress handlers, then the character unless handled.</summary>
     Private Shared Sub Type(Box As TextBox, Key As Char)
         Dim E As New KeyPressEventArgs(Key)

@@ -101,9 +101,19 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
             Return DirectCast(Src.Clone(), Array)
         End Function
 
-        ' Modal = 1 shows the form as a dialog over OwnerForm.
+        ' Modal = 1 shows the form as a dialog over OwnerForm. A dialog that hides itself ends
+        ' there, as under .NET; Mono enables the forms it disabled only when the dialog closes,
+        ' so they are enabled again here.
         Public Sub ShowForm(Form As Form, Optional Modal As Integer = 0, Optional OwnerForm As Form = Nothing)
-            If Modal = 1 Then Form.ShowDialog(OwnerForm) Else Form.Show(OwnerForm)
+            If Modal <> 1 Then Form.Show(OwnerForm) : Return
+            Dim Enabled As New List(Of Form)
+            For Each Open As Form In Application.OpenForms
+                If Open.Enabled Then Enabled.Add(Open)
+            Next
+            Form.ShowDialog(OwnerForm)
+            For Each Open As Form In Enabled
+                If Not Open.IsDisposed Then Open.Enabled = True
+            Next
         End Sub
 
         Public Function FontChangeBold(CurrentFont As Font, Bold As Boolean) As Font
