@@ -1,7 +1,7 @@
 ''' <summary>
-''' Documents and lists (jobs 31-33, 36, 40): fax TIFFs rendered, merged, converted and checked,
-''' recipient lists saved and loaded, the personal blacklist list, through the program's own
-''' modules and windows.
+''' Documents and lists (jobs 31-33, 36, 40, 43): fax TIFFs rendered, merged, converted and checked,
+''' cover pages edited, recipient lists saved and loaded, the personal blacklist list, through the
+''' program's own modules and windows.
 ''' </summary>
 Public Class DocumentsTests
     Public Sub New()
@@ -85,6 +85,28 @@ Public Class DocumentsTests
         Assert.True(Code > 0)
         Assert.Contains("1728", Utilities.BadTiffFileMessage(Code))
         Assert.Contains("1728", SendFax.FaxPageInsert(CoverPage("q.tif", 1), Small, 1, Merged))
+    End Sub
+
+    <Fact>
+    Public Sub CoverSheetEditorFormatsAndSavesThePage()
+        ' As Profiles > Front page > Edit opens it; a timer acts once the page is laid out (500 ms).
+        Dim Rtf As String = IO.Path.Combine(Dir(), "edited.rtf")
+        IO.File.WriteAllText(Rtf, "{\rtf1 Dear customer}")
+        Dim T As New Timer With {.Interval = 1500}
+        AddHandler T.Tick, Sub()
+                               T.Stop()
+                               Dim Editor = CType(Application.OpenForms("Form_CoverSheetEditor"), Form_CoverSheetEditor)
+                               Editor.RichTextBox_CoverSheet.SelectAll()
+                               Editor.ToolStripButton_TextBold.PerformClick()
+                               Editor.Button_OK.PerformClick()
+                           End Sub
+        T.Start()
+        Try
+            Assert.Equal(DialogResult.OK, Form_CoverSheetEditor.CoverSheetEditor(Rtf, 10, 10, 10, 10, "Norvato"))
+        Finally
+            T.Dispose()
+        End Try
+        Assert.Contains("\b Dear customer", IO.File.ReadAllText(Rtf))
     End Sub
 
     <Fact>

@@ -246,6 +246,9 @@ Public Class Form_CoverSheetEditor
         ' One-shot: the timer is stopped first so the layout runs once each time the form becomes
         ' visible.
         DirectCast(sender, Timer).Enabled = False
+        ' Only an installed printer has page settings to lay out; Mono's printer settings throw for
+        ' any other name.
+        If Not Linq.Enumerable.Contains(Linq.Enumerable.Cast(Of String)(PrinterSettings.InstalledPrinters), _PrinterName) Then Return
 
         Using oPD As New PrintDocument
             With oPD

@@ -273,9 +273,10 @@ Err_Proc:
 
         currentLangCode = iLangCode
         ' Only the first two letters of the culture code are used, so en-GB and en-US both become
-        ' the neutral culture "en". The regular culture is then set to the same value.
+        ' the neutral culture "en". The regular culture is that language's specific culture (en-US
+        ' for "en"), since Mono's RegionInfo, which PageSetupDialog reads, refuses a neutral one.
         System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(getCultureCode(iLangCode).Substring(0, 2))
-        System.Threading.Thread.CurrentThread.CurrentCulture = System.Threading.Thread.CurrentThread.CurrentUICulture
+        System.Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.CreateSpecificCulture(System.Threading.Thread.CurrentThread.CurrentUICulture.Name)
         GoTo set_currentLangName_param
 
 ' If applying the requested code fails, the language falls back to the one derived from the system
@@ -285,7 +286,7 @@ Err_set_currentLangName_param:
 
         currentLangCode = getDefaultLangCode()
         System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(getCultureCode(getDefaultLangCode()).Substring(0, 2))
-        System.Threading.Thread.CurrentThread.CurrentCulture = System.Threading.Thread.CurrentThread.CurrentUICulture
+        System.Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.CreateSpecificCulture(System.Threading.Thread.CurrentThread.CurrentUICulture.Name)
 
 set_currentLangName_param:
         On Error GoTo Err_set_currentLangName
