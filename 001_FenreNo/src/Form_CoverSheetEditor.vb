@@ -142,6 +142,9 @@ Public Class Form_CoverSheetEditor
 
     Private Sub ToolStripComboBox_FontName_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripComboBox_FontName.SelectedIndexChanged
         With RichTextBox_CoverSheet
+            ' UpdateSelectionInfo shows the font read back, which selects it here again; Mono still
+            ' reads the old font of a selection made by the user, so that would undo the choice.
+            If ToolStripComboBox_FontName.Text = .SelectionFont.Name Then Return
             .SelectionFont = New Font(ToolStripComboBox_FontName.Text, .SelectionFont.Size, .SelectionFont.Style, .SelectionFont.Unit)
         End With
         UpdateSelectionInfo()
