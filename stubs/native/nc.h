@@ -27,4 +27,12 @@ char *nc_assoc_command(const char *file_or_ext, const char *verb); /* malloc'd H
 void nc_week_year(int64_t t, int flag, int *year, int *week); /* ISO week of t (0 = now), local time;
                                   flag: January days before week 1 give (year, 0) (nc_base.c) */
 
+/* the running Mono process (nc_lists.c): mono_* functions by name, and WinForms objects; callers
+ * re-enter the runtime first (mono_threads_enter_gc_unsafe_region), since a P/Invoke left it */
+typedef void *(*monofn)();
+#define M(f) ((monofn)dlsym(RTLD_DEFAULT, "mono_" #f))
+void *nc_call(void *obj, const char *name, void *arg); /* obj.name(arg), arg points at the value or is
+                                  0 for none; the result (boxed if a value), NULL on an exception */
+void *nc_forms(const char *cls, const char *name, void *arg); /* static System.Windows.Forms.cls.name(arg) */
+
 #endif

@@ -2,7 +2,8 @@
  * behind a window handle inside the running Mono process (Mono embedding API, resolved with
  * dlsym: Control.FromHandle, then Columns/Items/SubItems) and writes its rows to a file;
  * file2ListView and readCsvFile parse a separated file (plain or gzip, UTF-8, quotes) and hand
- * each cell to the caller's callback. */
+ * each cell to the caller's callback. nc_call and nc_forms also serve the Win32 stand-in's window
+ * functions. */
 #define _GNU_SOURCE
 #include <dlfcn.h>
 #include <stdint.h>
@@ -12,12 +13,9 @@
 #include <zlib.h>
 #include "nc.h"
 
-typedef void *(*monofn)();
-#define M(f) ((monofn)dlsym(RTLD_DEFAULT, "mono_" #f))
-
 /* obj.name(arg) (arg: pointer to the argument value or 0 for none), first declaration found
  * from obj's class upwards */
-static void *call(void *obj, const char *name, void *arg)
+void *nc_call(void *obj, const char *name, void *arg)
 {
     void *k, *m = 0, *exc = 0, *a[1] = { arg };
     for (k = obj ? M(object_get_class)(obj) : 0; k && !m; k = M(class_get_parent)(k))
@@ -27,17 +25,28 @@ static void *call(void *obj, const char *name, void *arg)
     return exc ? 0 : obj;
 }
 
+/* the static System.Windows.Forms.<cls>.<name>(arg), NULL if there is none or it threw */
+void *nc_forms(const char *cls, const char *name, void *arg)
+{
+    void *img = M(image_loaded)("System.Windows.Forms"), *k, *m, *exc = 0, *a[1] = { arg };
+    if (!img || !(k = M(class_from_name)(img, "System.Windows.Forms", cls))
+        || !(m = M(class_get_method_from_name)(k, name, arg ? 1 : 0)))
+        return 0;
+    k = M(runtime_invoke)(m, 0, a, &exc);
+    return exc ? 0 : k;
+}
+
 static int count(void *coll)
 {
-    void *r = call(coll, "get_Count", 0);
+    void *r = nc_call(coll, "get_Count", 0);
     return r ? *(int *)M(object_unbox)(r) : 0;
 }
 
-static void *item(void *coll, int i) { return call(coll, "get_Item", &i); }
+static void *item(void *coll, int i) { return nc_call(coll, "get_Item", &i); }
 
 static void put(gzFile f, int col, const char *sep, char q, void *obj)
 {
-    void *str = obj ? call(obj, "get_Text", 0) : 0;
+    void *str = obj ? nc_call(obj, "get_Text", 0) : 0;
     char *s = str ? (char *)M(string_to_utf8)(str) : 0, *p;
     if (col) gzputs(f, sep);
     if (q) gzputc(f, q);
@@ -52,29 +61,26 @@ static void put(gzFile f, int col, const char *sep, char q, void *obj)
 int listView2File(int hwnd, const char *file, int header, const char *sep, char quote, int gz, int yield)
 {
     intptr_t hv = hwnd;
-    void *img = M(image_loaded)("System.Windows.Forms"), *k, *m, *lv = 0, *cols, *items, *subs, *exc = 0;
-    void *a[1] = { &hv };
+    void *lv, *cols, *items, *subs;
     char *name = *file ? nc_path(file) : strdup("/tmp/nc-listXXXXXX");
     int i, c, nc, ns, n;
     gzFile f = 0;
     void *sd, *gc = M(threads_enter_gc_unsafe_region)(&sd); /* the P/Invoke left the runtime: re-enter it */
-    if (img && (k = M(class_from_name)(img, "System.Windows.Forms", "Control"))
-        && (m = M(class_get_method_from_name)(k, "FromHandle", 1)))
-        lv = M(runtime_invoke)(m, 0, a, &exc);
-    if (lv && !exc && !*file) close(mkstemp(name));
-    if (!lv || exc || !(f = gzopen(name, gz ? "wb" : "wbT"))) {
+    lv = nc_forms("Control", "FromHandle", &hv);
+    if (lv && !*file) close(mkstemp(name));
+    if (!lv || !(f = gzopen(name, gz ? "wb" : "wbT"))) {
         M(threads_exit_gc_unsafe_region)(gc, &sd);
         free(name);
         return 0;
     }
-    cols = call(lv, "get_Columns", 0);
+    cols = nc_call(lv, "get_Columns", 0);
     nc = count(cols);
     for (c = 0; header && c < nc; c++) put(f, c, sep, quote, item(cols, c));
     if (header) gzputc(f, '\n');
-    items = call(lv, "get_Items", 0);
+    items = nc_call(lv, "get_Items", 0);
     n = count(items);
     for (i = 0; i < n; i++) {
-        subs = call(item(items, i), "get_SubItems", 0);
+        subs = nc_call(item(items, i), "get_SubItems", 0);
         ns = count(subs);
         for (c = 0; c < (nc ? nc : ns); c++) put(f, c, sep, quote, c < ns ? item(subs, c) : 0);
         gzputc(f, '\n');

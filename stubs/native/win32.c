@@ -2,8 +2,10 @@
  * shell32, secur32, winspool.drv and gdi32 (one library, libwin32.so; the dllmap sends each DLL
  * name here). Only the functions the VB code reaches (native-spec.md §12). Files, folders,
  * libraries, the INI reader, the registry key functions (on Mono's registry folders), the user
- * name and ShellExecute do the real work on this machine; window, printer and device-context
- * functions are plain, since the windows here are Mono's and there is no Win32 window manager. */
+ * name and ShellExecute do the real work on this machine. The windows here are the program's own
+ * WinForms windows: bringing one to the front, showing it and asking for the active one act on them
+ * through the Mono runtime (nc_lists.c); the other window, printer and device-context functions
+ * are plain, since there is no Win32 window manager. */
 #define _GNU_SOURCE
 #include <dirent.h>
 #include <dlfcn.h>
@@ -299,17 +301,40 @@ int GetPrivateProfileStringW(const char *sec, const char *key, const char *def, 
     return chars;
 }
 
+/* ---------------- user32: the program's WinForms windows ---------------- */
+
+/* calls name() on the WinForms control of hwnd; its Visible before, -1 if hwnd is none of ours */
+static int window(intptr_t hwnd, const char *name)
+{
+    void *sd, *gc = M(threads_enter_gc_unsafe_region)(&sd); /* the P/Invoke left the runtime: re-enter it */
+    void *c = nc_forms("Control", "FromHandle", &hwnd), *v = c ? nc_call(c, "get_Visible", 0) : 0;
+    int was = c ? v && *(char *)M(object_unbox)(v) : -1;
+    if (c) nc_call(c, name, 0);
+    M(threads_exit_gc_unsafe_region)(gc, &sd);
+    return was;
+}
+
+int BringWindowToTop(intptr_t hwnd) { return window(hwnd, "Activate") >= 0; } /* a form comes up, active */
+int ShowWindow(intptr_t hwnd, int cmd) { return window(hwnd, cmd ? "Show" : "Hide") > 0; } /* 0 = SW_HIDE */
+
+/* the program's active form (there is no other process's window to know of) */
+intptr_t GetForegroundWindow(void)
+{
+    void *sd, *gc = M(threads_enter_gc_unsafe_region)(&sd);
+    void *f = nc_forms("Form", "get_ActiveForm", 0), *h = f ? nc_call(f, "get_Handle", 0) : 0;
+    intptr_t r = h ? *(intptr_t *)M(object_unbox)(h) : 0;
+    M(threads_exit_gc_unsafe_region)(gc, &sd);
+    return r;
+}
+
 /* ---------------- user32, gdi32, winspool: plain (no Win32 windows, printers or DCs here) ---------------- */
 
 int SetWindowLongA(int hwnd, int index, intptr_t value) { return 0; } /* the delegate is never called */
 int CallWindowProcA(int prev, int hwnd, int msg, int w, int l) { return 0; }
 int GetWindowLongA(int hwnd, int index) { return hwnd && index == -16 ? 0x50000000 : 0; } /* GWL_STYLE: a visible child window */
 int SendMessageA(intptr_t hwnd, int msg, intptr_t w, intptr_t l) { return 0; }
-intptr_t GetForegroundWindow(void) { return 0; }
 unsigned GetWindowThreadProcessId(intptr_t hwnd, unsigned *pid) { return 0; }
 int AttachThreadInput(unsigned a, unsigned b, int on) { return 0; }
-int BringWindowToTop(intptr_t hwnd) { return 0; }
-int ShowWindow(intptr_t hwnd, int cmd) { return 0; }
 int IsWindowVisible(intptr_t hwnd) { return 0; }
 int CreateDCA(const char *drv, const char *dev, int out, int init) { return 0; }
 
