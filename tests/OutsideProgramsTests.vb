@@ -143,10 +143,9 @@ Public Class OutsideProgramsTests
         Dim OldProxy = Environment.GetEnvironmentVariable("http_proxy")
         Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & Port & "/")
         System.Net.WebRequest.DefaultWebProxy = System.Net.WebRequest.GetSystemWebProxy()
-        ' The program downloads into the Temp folder of its data folder.
+        ' The program downloads into the Temp folder of its data folder, which it makes itself.
         Dim TempDir = Profile.DefaultDataDir().Replace("\", "/") & "/Temp"
-        IO.Directory.CreateDirectory(TempDir)
-        IO.File.Delete(TempDir & "/version.ini")
+        If IO.Directory.Exists(TempDir) Then IO.Directory.Delete(TempDir, True)
         Dim Answer = Localized.GetLocalized("Fax4Win.FaxView.UpdateClient." & If(Newer, "NewVersionAvailable", "NoNewVersionAvailable"), "%1", "%2", "%3")
         Dim Check As New UpdateForm
         Try

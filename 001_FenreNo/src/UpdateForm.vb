@@ -79,6 +79,7 @@ Public Class UpdateForm
             downloadUri = New System.Uri(downloadPath & downloadFile)
             If checkIfUriExists(downloadUri, True) Then
                 Try
+                    Utilities.CreateNewDirectory(tempPath)
                     WebClient.DownloadFileAsync(downloadUri, tempPath & downloadFile)
                 Catch ex As System.Net.WebException
                     Dim tmpStatusCode As Int32
