@@ -342,11 +342,17 @@ Partial Friend Class cFaxView
 
         ' Showing the IPC window at 1x1 far off-screen, then hiding it, creates its window without
         ' it appearing; it is then moved back.
+        ' Its layout waits meanwhile and its size comes back first: Mono's layout would squeeze the
+        ' anchored boxes to nothing at 1x1 and stretch them over the Send Data button later.
+        Dim IpcSize As System.Drawing.Size = WMCom.IPC.Size
+        WMCom.IPC.SuspendLayout()
         WMCom.IPC.Left = 5000
         WMCom.IPC.Width = 1
         WMCom.IPC.Height = 1
         WMCom.IPC.Show()
         WMCom.IPC.Hide()
+        WMCom.IPC.Size = IpcSize
+        WMCom.IPC.ResumeLayout(False)
         WMCom.IPC.Left = 5
         WMCom.IPC.Top = 5
         WMCom.IPC.XmitPing()
