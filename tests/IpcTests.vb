@@ -131,4 +131,43 @@ Public Class IpcTests
         Assert.True(Ender.WaitForExit(5000), "EndAllInstances did not end")
         Assert.Equal(0, WMCom.TransmitterHWND())
     End Sub
+
+    Private Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal Name As IntPtr) As IntPtr
+    Private Declare Function XDefaultRootWindow Lib "libX11.so.6" (ByVal Display As IntPtr) As IntPtr
+    Private Declare Function XQueryTree Lib "libX11.so.6" (ByVal Display As IntPtr, ByVal Window As IntPtr, ByRef Root As IntPtr, ByRef Parent As IntPtr, ByRef Children As IntPtr, ByRef Count As Integer) As Integer
+    Private Declare Function XGetWindowAttributes Lib "libX11.so.6" (ByVal Display As IntPtr, ByVal Window As IntPtr, ByVal Attributes As Byte()) As Integer
+    Private Declare Function XFetchName Lib "libX11.so.6" (ByVal Display As IntPtr, ByVal Window As IntPtr, ByRef Name As IntPtr) As Integer
+    Private Declare Function XCloseDisplay Lib "libX11.so.6" (ByVal Display As IntPtr) As Integer
+
+    ''' <summary>The names of the windows shown on this display (no window manager: the root's children).</summary>
+    Private Shared Function ShownWindows() As List(Of String)
+        Dim Display = XOpenDisplay(IntPtr.Zero), Root, Parent, Children, Name As IntPtr, Count As Integer
+        Dim Shown As New List(Of String)
+        XQueryTree(Display, XDefaultRootWindow(Display), Root, Parent, Children, Count)
+        For i = 0 To Count - 1
+            Dim Window = Runtime.InteropServices.Marshal.ReadIntPtr(Children, i * IntPtr.Size), Attributes(135) As Byte
+            ' XWindowAttributes.map_state (at 92 on 64 bits) is 2 for a viewable window.
+            If XGetWindowAttributes(Display, Window, Attributes) <> 0 AndAlso BitConverter.ToInt32(Attributes, 92) = 2 AndAlso XFetchName(Display, Window, Name) <> 0 Then
+                Shown.Add(Runtime.InteropServices.Marshal.PtrToStringAnsi(Name))
+            End If
+        Next
+        XCloseDisplay(Display)
+        Return Shown
+    End Function
+
+    ''' <summary>The transmitter starts with no window, also when its tray icon shows.</summary>
+    <Fact>
+    Public Sub TransmitterStartsWithNoWindowShown()
+        Utilities.RegSaveSetting("Server Connection", "Transmitter Hidden", "0")
+        Try
+            StartTransmitter()
+            Dim Until = Now.AddSeconds(4)
+            Do While Now < Until
+                Assert.DoesNotContain("Transmitter", ShownWindows())
+                Threading.Thread.Sleep(200)
+            Loop
+        Finally
+            Utilities.RegSaveSetting("Server Connection", "Transmitter Hidden", "")
+        End Try
+    End Sub
 End Class

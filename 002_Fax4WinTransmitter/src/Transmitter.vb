@@ -214,6 +214,16 @@ Friend Partial Class Transmitter
         End If
     End Sub
 
+    ''' <summary>
+    ''' Application.Run shows the main form, and its first show raises Load, which hides the
+    ''' window: the transmitter stays hidden until mPopRestore shows it.
+    ''' </summary>
+    Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
+        Dim FirstShow As Boolean = Not Created
+        MyBase.SetVisibleCore(value)
+        If FirstShow Then MyBase.SetVisibleCore(False)
+    End Sub
+
     Private Sub Transmitter_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim CloseReason As System.Windows.Forms.CloseReason = eventArgs.CloseReason
