@@ -142,4 +142,22 @@ Public Class WindowsTests
             CheckShown(Host, "ComTypeFrame", "JobList")
         End Using
     End Sub
+
+    <Fact>
+    Public Sub IdleTrayIconShowsUnlessTheTransmitterIsHidden()
+        Dim Forms = Fax4WinTransmitter.My.MyProject.Forms
+        Try
+            Fax4WinTransmitter.SystemTray.SetDefaults("Transmitter", Nothing, Nothing)    ' as the start does
+            Utilities.RegSaveSetting("Server Connection", "Transmitter Hidden", "0")
+            Fax4WinTransmitter.SystemTray.ShowInSysTray(True)
+            Assert.True(Forms.Transmitter.NotifyIcon1.Visible)
+            Assert.NotNull(Forms.Transmitter.NotifyIcon1.Icon)
+            Utilities.RegSaveSetting("Server Connection", "Transmitter Hidden", "")
+            Fax4WinTransmitter.SystemTray.ShowInSysTray(True)
+            Assert.False(Forms.Transmitter.NotifyIcon1.Visible)
+        Finally
+            Forms.Transmitter.NotifyIcon1.Visible = False
+            Forms.Transmitter = Nothing
+        End Try
+    End Sub
 End Class
