@@ -144,6 +144,20 @@ Public Class WindowsTests
     End Sub
 
     <Fact>
+    Public Sub ChangeListSizeSwitchesTheListHeightsAndBack()
+        Using Transmitter As New Fax4WinTransmitter.Transmitter
+            Dim List = Transmitter.XmitFrame_Report, Heights As New List(Of Integer)
+            For i = 1 To 3
+                List.ToggleSize()                           ' as the button does for each list
+                Heights.Add(List.GetHeight())
+                Assert.True(List.Height >= List.GetHeight(), "the list is cut")
+            Next
+            Dim Low = Microsoft.VisualBasic.Compatibility.VB6.Support.TwipsToPixelsY(1935), High = Microsoft.VisualBasic.Compatibility.VB6.Support.TwipsToPixelsY(2895)
+            Assert.Equal({Low, High, Low}, Heights.ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub IdleTrayIconShowsUnlessTheTransmitterIsHidden()
         Dim Forms = Fax4WinTransmitter.My.MyProject.Forms
         Try

@@ -59,7 +59,7 @@ Partial Class ComType
         Me.ComTypeFrame.Controls.Add(Me.EntryCount)
         Me.ComTypeFrame.Controls.Add(Me.Label2)
         Me.ComTypeFrame.Controls.Add(Me.DoneCount)
-        Me.ComTypeFrame.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComTypeFrame.Dock = System.Windows.Forms.DockStyle.Top
         Me.ComTypeFrame.ForeColor = System.Drawing.SystemColors.ControlText
         Me.ComTypeFrame.Location = New System.Drawing.Point(0, 0)
         Me.ComTypeFrame.Name = "ComTypeFrame"

@@ -173,6 +173,8 @@ Friend Partial Class Transmitter
         Me.XmitFrame_Cancel.ToggleSize()
         Me.XmitFrame_Report.ToggleSize()
         Me.XmitFrame_Create.ToggleSize()
+        ' The frames stack by the heights ToggleSize gave them.
+        Transmitter_Resize(Me, New System.EventArgs())
 
         If UsingMemChecker() Then
             mPopCheckMemory.Visible = True
