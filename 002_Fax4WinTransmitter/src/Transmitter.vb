@@ -326,9 +326,11 @@ doNothing:
         Dim xProcess As New System.Diagnostics.Process()
         Dim fullpath As String
         If FaxViewHWND() = 0 Then
-            fullpath = RegGetSetting("", "Application Path", AppPath) & "\" & RegGetSetting("", "Application Exe", "Fenreno.exe")
+            fullpath = RegGetSetting("", "Application Path", AppPath) & "\" & RegGetSetting("", "Application Exe", "FenreNo.exe")
             If FileExists(fullpath) Then
-                xProcess.StartInfo.FileName = fullpath
+                ' Mono takes the started program's folder from this name: a full path in this
+                ' system's own form.
+                xProcess.StartInfo.FileName = System.IO.Path.GetFullPath(fullpath)
                 xProcess.StartInfo.UseShellExecute = False
                 xProcess.Start()
             Else
