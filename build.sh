@@ -10,7 +10,7 @@ cp stubs/app.config "$OUT/SetSpoolerPrivileges.dll.config"
 cp -r 001_FenreNo/src/Bundles "$OUT/"
 mkdir -p "$OUT/Temp" # the work folder that an installation provides beside the program
 CC="gcc -shared -fPIC -O1"
-$CC -o "$OUT/libNorvatoClient.so" stubs/native/nc_*.c -lpthread -ltiff -lz -ldl -lm
+$CC -o "$OUT/libNorvatoClient.so" stubs/native/nc_*.c -lpthread -ltiff -lz -ldl -lm -lcurl
 $CC -o "$OUT/libFax4WinLocal.so" stubs/native/fax4winlocal.c -ldl
 $CC -o "$OUT/libwin32.so" stubs/native/win32.c -L"$OUT" -lNorvatoClient -Wl,-rpath,'$ORIGIN' -ldl
 $CC -o "$OUT/libodbc32shim.so" stubs/native/odbc32.c -lodbc

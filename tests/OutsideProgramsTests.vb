@@ -1,11 +1,13 @@
 ''' <summary>
 ''' The outside programs the client reaches: Outlook's contacts (the Outlook stand-in beside the
 ''' program, reading the file that FAX_OUTLOOK_CONTACTS names), an ODBC data source (unixODBC with
-''' the SQLite driver, a DSN in the odbc.ini that ODBCINI names) and the update server (a local
-''' HTTP server that http_proxy points at).
+''' the SQLite driver, a DSN in the odbc.ini that ODBCINI names), the update server (a local
+''' HTTP server that http_proxy points at) and the transmitter's proxy (a local one that asks for
+''' credentials).
 ''' </summary>
 Public Class OutsideProgramsTests
     Implements IDisposable
+    Private Const HKCU As Integer = -2147483647
     Private Shared ReadOnly Dir As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "outside-" & Guid.NewGuid().ToString("N"))).FullName
     Private Shared OdbcReady As Boolean
     Private ReadOnly Culture = Threading.Thread.CurrentThread.CurrentCulture, UICulture = Threading.Thread.CurrentThread.CurrentUICulture
@@ -103,6 +105,21 @@ Public Class OutsideProgramsTests
         End Using
     End Sub
 
+    ''' <summary>Answers requests on a background thread, one a call, until its server stops.</summary>
+    Private Shared Sub Serve(ByVal Answer As Action)
+        Dim Serving As New Threading.Thread(
+            Sub()
+                Try
+                    Do
+                        Answer()
+                    Loop
+                Catch ex As Exception
+                End Try
+            End Sub)
+        Serving.IsBackground = True
+        Serving.Start()
+    End Sub
+
     ''' <summary>
     ''' The update server answers through the proxy that http_proxy names: a wildcard prefix, as
     ''' the proxied requests name the program's update host.
@@ -122,24 +139,16 @@ Public Class OutsideProgramsTests
         Server.Prefixes.Add("http://*:" & Port & "/")
         Server.Start()
         Dim Requests As New List(Of String)
-        Dim Serving As New Threading.Thread(
-            Sub()
-                Try
-                    Do
-                        Dim Context = Server.GetContext()
-                        SyncLock Requests
-                            Requests.Add(Context.Request.HttpMethod & " " & Context.Request.RawUrl)
-                        End SyncLock
-                        Dim Body = Text.Encoding.ASCII.GetBytes(Ini)
-                        Context.Response.ContentLength64 = Body.Length
-                        If Context.Request.HttpMethod = "GET" Then Context.Response.OutputStream.Write(Body, 0, Body.Length)
-                        Context.Response.Close()
-                    Loop
-                Catch ex As Exception
-                End Try
-            End Sub)
-        Serving.IsBackground = True
-        Serving.Start()
+        Serve(Sub()
+                  Dim Context = Server.GetContext()
+                  SyncLock Requests
+                      Requests.Add(Context.Request.HttpMethod & " " & Context.Request.RawUrl)
+                  End SyncLock
+                  Dim Body = Text.Encoding.ASCII.GetBytes(Ini)
+                  Context.Response.ContentLength64 = Body.Length
+                  If Context.Request.HttpMethod = "GET" Then Context.Response.OutputStream.Write(Body, 0, Body.Length)
+                  Context.Response.Close()
+              End Sub)
         Dim OldProxy = Environment.GetEnvironmentVariable("http_proxy")
         Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & Port & "/")
         System.Net.WebRequest.DefaultWebProxy = System.Net.WebRequest.GetSystemWebProxy()
@@ -166,6 +175,71 @@ Public Class OutsideProgramsTests
             Server.Close()
             Environment.SetEnvironmentVariable("http_proxy", OldProxy)
             System.Net.WebRequest.DefaultWebProxy = System.Net.WebRequest.GetSystemWebProxy()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The transmitter's connection check goes through its own proxy ("Use Proxy" 2), here one that
+    ''' answers every tunnel request with 407: the question opens the proxy dialog; OK sends its
+    ''' credentials with the next request and Store keeps them; Cancel sends nothing more.
+    ''' </summary>
+    <Fact>
+    Public Sub ProxyQuestionIsAnsweredWithTheDialogsCredentials()
+        Dim Proxy As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0)
+        Proxy.Start()
+        Dim Sent As New List(Of String)                 ' the Proxy-Authorization of each request
+        Serve(Sub()
+                  Using Client = Proxy.AcceptTcpClient(), Reader As New IO.StreamReader(Client.GetStream())
+                      Dim Line As String, Authorization As String = ""
+                      Do
+                          Line = Reader.ReadLine()
+                          If Line.StartsWith("Proxy-Authorization: ") Then Authorization = Line.Substring(21)
+                      Loop Until Line = ""
+                      SyncLock Sent
+                          Sent.Add(Authorization)
+                      End SyncLock
+                      Dim Answer = Text.Encoding.ASCII.GetBytes("HTTP/1.1 407 Proxy Authentication Required" & vbCrLf & "Proxy-Authenticate: Basic realm=""Test""" & vbCrLf & "Content-Length: 0" & vbCrLf & vbCrLf)
+                      Client.GetStream().Write(Answer, 0, Answer.Length)
+                  End Using
+              End Sub)
+        Dim UseProxy = Utilities.RegGetSetting("Server Connection", "Use Proxy", "1")
+        Utilities.RegSaveSetting("Server Connection", "Use Proxy", "2")
+        Utilities.RegSaveSetting("Server Connection", "Proxy:Port", "127.0.0.1:" & CType(Proxy.LocalEndpoint, System.Net.IPEndPoint).Port)
+        Dim Forms = Fax4WinTransmitter.My.MyProject.Forms
+        ' The feedback timer's work, until the dialog shows.
+        Dim Asked = Function()
+                        Dim Until = Now.AddSeconds(10)
+                        Do Until Forms.ProxyAuthentication.Visible Or Now > Until
+                            Fax4WinTransmitter.Xmit.WorkFeedback()
+                            Application.DoEvents()
+                        Loop
+                        Return Forms.ProxyAuthentication.Visible
+                    End Function
+        Try
+            Fax4WinTransmitter.Xmit.Init("Fax4WinTransmitter.exe", "1.00.000", 0)  ' its start checks the connection
+            Assert.True(Asked(), "no proxy dialog")
+            Dim Dialog = Forms.ProxyAuthentication
+            Assert.Equal("Test", Dialog.HostName.Text)
+            Assert.False(Dialog.Domain.Visible)             ' Basic: no domain
+            Dialog.ProxyUserName.Text = "alice"
+            Dialog.ProxyPassword.Text = "pw"
+            Dialog.StoreAuthorization.Checked = True
+            Dialog.OKButton.PerformClick()
+            Assert.True(Asked(), "the proxy did not ask again")
+            Assert.Equal({"", "Basic " & Convert.ToBase64String(Text.Encoding.ASCII.GetBytes("alice:pw"))}, Sent.ToArray())
+            Assert.Equal("BASIC#YWxpY2U6cHc=", Utilities.RegGetSetting("Server Connection", "Proxy Authorization", "", HKCU))
+            Dialog.CancelButton_Renamed.PerformClick()
+            Threading.Thread.Sleep(1500)
+            Assert.Equal(2, Sent.Count)
+        Finally
+            Fax4WinTransmitter.Xmit.TerminateThreads()
+            Fax4WinTransmitter.Xmit.Destruct()
+            Proxy.Stop()
+            Utilities.RegSaveSetting("Server Connection", "Use Proxy", UseProxy)
+            Utilities.RegSaveSetting("Server Connection", "Proxy:Port", "")
+            Utilities.RegSaveSetting("Server Connection", "Proxy Authorization", "", HKCU)
+            Forms.ProxyAuthentication = Nothing
+            Forms.Transmitter = Nothing
         End Try
     End Sub
 End Class

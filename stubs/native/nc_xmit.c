@@ -5,7 +5,11 @@
  * The fax server is NOT rebuilt: this part is a plain stand-in for it. There is no server, so a
  * connection check fails after its timeout ("CONNECTION=NONE", "Fax4Win.XmitConnection=NONE"),
  * a transmitted job gets no answer (it stays released in the outbox, listed by the transmitter),
- * no progress, proxy-authentication or balloon line ever comes from a server. */
+ * no progress or balloon line ever comes from a server. The library's own way to the server is
+ * real: with a proxy set ("Server Connection\Use Proxy" 1 the system's, 2 "Proxy:Port"), a check
+ * asks it (through libcurl) for a tunnel to the server; a 407 answer gives a PROXYAUTH line, and
+ * the credentials that come back through xmitSetProxyAuthString (or the stored "Proxy
+ * Authorization") go with the next request. */
 #define _GNU_SOURCE
 #include <pthread.h>
 #include <stdarg.h>
@@ -15,13 +19,18 @@
 #include <strings.h>
 #include <time.h>
 #include <unistd.h>
+#include <curl/curl.h>
 #include "nc.h"
 
 #define CHECK_TIMEOUT 10          /* seconds a connection check waits for the server */
+#define SERVER "faxserver.example:443" /* the fax server's address (no server answers there) */
+#define HKCU ((int)0x80000001u)
 extern int nc_xmit_on;            /* nc_ipc.c */
 char *nc_ipc_next_xmit(int *from);
 int WMComSendMessageHWND(const char *text, int hwnd);
 short fax4WinGetJobs(int step, int (*cb)(void *job), int (*yield)(int), int arg, int y, int w, int d); /* nc_jobs.c */
+int getProxySetting(const char *protocol, const char *host);   /* nc_base.c */
+int xmitDecode(const char *s, int len);
 
 typedef struct line { struct line *next; char *text; } line;
 static line *head, *tail;
@@ -29,7 +38,10 @@ static pthread_mutex_t lock = PTHREAD_MUTEX_INITIALIZER;
 static pthread_t worker;
 static int running, paused, reload;
 static time_t check_start;
-static char *proxy_auth;
+static char *proxy_auth;                    /* "user:pw" from xmitSetProxyAuthString; NULL: none given */
+static int ask, asking;                     /* a check is to ask the proxy; a PROXYAUTH line waits for its answer */
+static long scheme = CURLAUTH_BASIC;        /* the proxy's scheme: from its last 407, or the stored one's */
+static char realm[256];
 
 static void feed(const char *fmt, ...)
 {
@@ -49,7 +61,7 @@ static void start_check(void)
 {
     pthread_mutex_lock(&lock);
     int start = !check_start;
-    if (start) check_start = time(0);
+    if (start) check_start = time(0), ask = 1;
     pthread_mutex_unlock(&lock);
     if (start) feed("CONNECTION=TESTING");
 }
@@ -80,15 +92,103 @@ static void handle(const char *m, int from)
     /* "Xmit.Show": a native library cannot show the Mono form; nothing is done */
 }
 
+/* the proxy on the way to the server as "host:port", malloc'd; NULL for none */
+static char *proxy(void)
+{
+    char *s = nc_get_setting("Server Connection", "Use Proxy", "1", 0), *p = 0;
+    int use = atoi(s), h;
+    free(s);
+    if (use == 1 && (h = getProxySetting("https", SERVER))) p = strdup(nc_cstr(h)), nc_release(h);
+    if (use == 2 && !*(p = nc_get_setting("Server Connection", "Proxy:Port", "", 0))) free(p), p = 0;
+    return p;
+}
+
+/* the credentials for the next request: those given last, else the stored "BASIC#" / "NTLM#" ones */
+static char *credentials(void)
+{
+    char *s = 0, *c;
+    int h;
+    pthread_mutex_lock(&lock);
+    if (proxy_auth) s = strdup(proxy_auth);
+    pthread_mutex_unlock(&lock);
+    if (s) return s;
+    s = nc_get_setting("Server Connection", "Proxy Authorization", "", HKCU);
+    if (!(c = strchr(s, '#'))) { *s = 0; return s; }
+    scheme = strncasecmp(s, "NTLM#", 5) ? CURLAUTH_BASIC : CURLAUTH_NTLM;
+    h = xmitDecode(c + 1, -1);
+    free(s);
+    s = strdup(nc_cstr(h));
+    nc_release(h);
+    return s;
+}
+
+/* a header of the proxy's answer: the schemes and the realm its Proxy-Authenticate lines offer */
+static long offered;
+static size_t header(char *b, size_t size, size_t n, void *unused)
+{
+    char line[512], *v = line + 19, *r;
+    (void)unused;
+    n *= size;
+    snprintf(line, sizeof line, "%.*s", (int)n, b);
+    if (!strncasecmp(line, "Proxy-Authenticate:", 19)) {
+        v += strspn(v, " ");
+        offered |= strncasecmp(v, "NTLM", 4) ? CURLAUTH_BASIC : CURLAUTH_NTLM;
+        if ((r = strcasestr(v, "realm=\"")))
+            snprintf(realm, sizeof realm, "%.*s", (int)strcspn(r + 7, "\"\r\n"), r + 7);
+    }
+    return n;
+}
+
+/* asks the proxy for a tunnel to the server, with the credentials there are; a 407 answer asks
+ * the user for them (PROXYAUTH) */
+static void ask_proxy(void)
+{
+    char *p = proxy(), *cred;
+    CURL *c;
+    long code = 0;
+    if (!p || !(c = curl_easy_init())) { free(p); return; }
+    cred = credentials();
+    offered = 0;
+    realm[0] = 0;
+    curl_easy_setopt(c, CURLOPT_URL, "http://" SERVER "/");
+    curl_easy_setopt(c, CURLOPT_PROXY, p);
+    curl_easy_setopt(c, CURLOPT_HTTPPROXYTUNNEL, 1L);
+    curl_easy_setopt(c, CURLOPT_CONNECT_ONLY, 1L);
+    curl_easy_setopt(c, CURLOPT_TIMEOUT, (long)CHECK_TIMEOUT);
+    curl_easy_setopt(c, CURLOPT_HEADERFUNCTION, header);
+    if (*cred) {
+        curl_easy_setopt(c, CURLOPT_PROXYUSERPWD, cred);
+        curl_easy_setopt(c, CURLOPT_PROXYAUTH, scheme);
+    }
+    curl_easy_perform(c);
+    curl_easy_getinfo(c, CURLINFO_HTTP_CONNECTCODE, &code);
+    curl_easy_cleanup(c);
+    if (code == 407) {
+        scheme = offered & CURLAUTH_NTLM ? CURLAUTH_NTLM : CURLAUTH_BASIC;
+        pthread_mutex_lock(&lock);
+        asking = 1;
+        pthread_mutex_unlock(&lock);
+        feed("PROXYAUTH(%s,%s,%s)", *realm ? realm : p, p, scheme == CURLAUTH_NTLM ? "NTLM" : "BASIC");
+    }
+    free(p);
+    free(cred);
+}
+
 static void *work(void *unused)
 {
     char *m;
-    int from, failed;
+    int from, failed, go;
     (void)unused;
     while (running) {
         while ((m = nc_ipc_next_xmit(&from))) { handle(m, from); free(m); }
         pthread_mutex_lock(&lock);
-        failed = check_start && time(0) - check_start >= CHECK_TIMEOUT;   /* no server answered */
+        go = ask;
+        ask = 0;
+        pthread_mutex_unlock(&lock);
+        if (go) ask_proxy();
+        pthread_mutex_lock(&lock);
+        /* no server answered; a question to the user holds the check until it is answered */
+        failed = check_start && !asking && time(0) - check_start >= CHECK_TIMEOUT;
         if (failed) check_start = 0;
         pthread_mutex_unlock(&lock);
         if (failed) {
@@ -144,13 +244,19 @@ int xmitSetPauseWorker(int pause) { return paused = pause != 0; }
 int xmitGetConnectCheckDuration(void) { time_t s = check_start; return s ? (int)(time(0) - s) : -1; }
 int xmitRequestVersionInfoTimeout(void) { return CHECK_TIMEOUT; }
 int xmitForceCheckConnectHTTPS(void) { start_check(); return 0; }
-/* the token fax4winInit gets for proxy-authentication requests, which a missing server never makes */
+/* the token fax4winInit gets for proxy-authentication requests */
 int xmitAddressOfAsyncGetProxyAuth(void) { return 1; }
 
+/* the answer to a PROXYAUTH line: credentials ask the proxy again at once; "" (cancelled) lets
+ * the check run out */
 void xmitSetProxyAuthString(const char *userPassword)
 {
+    pthread_mutex_lock(&lock);
     free(proxy_auth);
     proxy_auth = strdup(userPassword ? userPassword : "");
+    if (asking && *proxy_auth) check_start = time(0), ask = 1;
+    asking = 0;
+    pthread_mutex_unlock(&lock);
 }
 
 void doCrash(void) { abort(); }
