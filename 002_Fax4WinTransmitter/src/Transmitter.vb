@@ -226,6 +226,14 @@ Friend Partial Class Transmitter
         If FirstShow Then MyBase.SetVisibleCore(False)
     End Sub
 
+    ''' <summary>
+    ''' A window manager that got that first show late maps the window after it was hidden, and
+    ''' activates it: it is hidden again.
+    ''' </summary>
+    Private Sub Transmitter_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        If Not Visible Then MyBase.SetVisibleCore(True) : MyBase.SetVisibleCore(False)
+    End Sub
+
     Private Sub Transmitter_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim CloseReason As System.Windows.Forms.CloseReason = eventArgs.CloseReason
