@@ -173,6 +173,8 @@ Friend Partial Class Transmitter
         Me.XmitFrame_Cancel.ToggleSize()
         Me.XmitFrame_Report.ToggleSize()
         Me.XmitFrame_Create.ToggleSize()
+        ' The frames stack by the heights ToggleSize gave them.
+        Transmitter_Resize(Me, New System.EventArgs())
 
         If UsingMemChecker() Then
             mPopCheckMemory.Visible = True
@@ -212,6 +214,24 @@ Friend Partial Class Transmitter
         Else
             Call ShowInSysTray(True)
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Application.Run shows the main form, and its first show raises Load, which hides the
+    ''' window: the transmitter stays hidden until mPopRestore shows it.
+    ''' </summary>
+    Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
+        Dim FirstShow As Boolean = Not Created
+        MyBase.SetVisibleCore(value)
+        If FirstShow Then MyBase.SetVisibleCore(False)
+    End Sub
+
+    ''' <summary>
+    ''' A window manager that got that first show late maps the window after it was hidden, and
+    ''' activates it: it is hidden again.
+    ''' </summary>
+    Private Sub Transmitter_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        If Not Visible Then MyBase.SetVisibleCore(True) : MyBase.SetVisibleCore(False)
     End Sub
 
     Private Sub Transmitter_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
@@ -314,9 +334,11 @@ doNothing:
         Dim xProcess As New System.Diagnostics.Process()
         Dim fullpath As String
         If FaxViewHWND() = 0 Then
-            fullpath = RegGetSetting("", "Application Path", AppPath) & "\" & RegGetSetting("", "Application Exe", "Fenreno.exe")
+            fullpath = RegGetSetting("", "Application Path", AppPath) & "\" & RegGetSetting("", "Application Exe", "FenreNo.exe")
             If FileExists(fullpath) Then
-                xProcess.StartInfo.FileName = fullpath
+                ' Mono takes the started program's folder from this name: a full path in this
+                ' system's own form.
+                xProcess.StartInfo.FileName = System.IO.Path.GetFullPath(fullpath)
                 xProcess.StartInfo.UseShellExecute = False
                 xProcess.Start()
             Else
