@@ -164,6 +164,7 @@ int WMComInit(int hwnd, const char *tag, int timeout)
     char p[300], v[20];
     (void)timeout;
     self = hwnd;
+    winpid(hwnd);   /* X reuses the ids of ended clients: a dead owner's queue is not inherited */
     snprintf(p, sizeof p, "%s/w%08x", dir(), (unsigned)hwnd);
     mkdir(p, 0700);
     strcat(p, "/pid");
