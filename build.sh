@@ -8,6 +8,7 @@ for p in stubs/Outlook/Outlook.vbproj 002_Fax4WinTransmitter/src/Fax4WinTransmit
 done
 cp stubs/app.config "$OUT/SetSpoolerPrivileges.dll.config"
 cp -r 001_FenreNo/src/Bundles "$OUT/"
+cp "001_FenreNo/src/Cover Page.rtf" "$OUT/" # the default cover page a new profile copies
 mkdir -p "$OUT/Temp" # the work folder that an installation provides beside the program
 CC="gcc -shared -fPIC -O1"
 $CC -o "$OUT/libNorvatoClient.so" stubs/native/nc_*.c -lpthread -ltiff -lz -ldl -lm -lcurl

@@ -87,6 +87,23 @@ Public Class DocumentsTests
         Assert.Contains("1728", SendFax.FaxPageInsert(CoverPage("q.tif", 1), Small, 1, Merged))
     End Sub
 
+    ''' <summary>A profile without a cover page gets the default one that ships beside the program.</summary>
+    <Fact>
+    Public Sub NewProfileTakesTheShippedCoverPage()
+        Dim Covers As String = IO.Path.Combine(Dir(), "covers")
+        Dim OldPath = Utilities.AppPath
+        Utilities.AppPath = FenreNo.My.MyProject.Application.Info.DirectoryPath   ' as the start sets it
+        Try
+            Profile.SetFrontPageDir(Covers)
+            Profile.SetFrontPageFileName("")
+            Assert.Equal("Cover Page.rtf", Profile.FrontPageFileName())
+            Assert.Contains("[Subject]", IO.File.ReadAllText(IO.Path.Combine(Covers, "Cover Page.rtf")))
+        Finally
+            Utilities.AppPath = OldPath
+            Profile.SetFrontPageDir("")
+        End Try
+    End Sub
+
     <Fact>
     Public Sub CoverSheetEditorFormatsAndSavesThePage()
         ' As Profiles > Front page > Edit opens it; a timer acts once the page is laid out (500 ms).
