@@ -91,15 +91,12 @@ Public Class DocumentsTests
     <Fact>
     Public Sub NewProfileTakesTheShippedCoverPage()
         Dim Covers As String = IO.Path.Combine(Dir(), "covers")
-        Dim OldPath = Utilities.AppPath
-        Utilities.AppPath = FenreNo.My.MyProject.Application.Info.DirectoryPath   ' as the start sets it
         Try
             Profile.SetFrontPageDir(Covers)
             Profile.SetFrontPageFileName("")
             Assert.Equal("Cover Page.rtf", Profile.FrontPageFileName())
             Assert.Contains("[Subject]", IO.File.ReadAllText(IO.Path.Combine(Covers, "Cover Page.rtf")))
         Finally
-            Utilities.AppPath = OldPath
             Profile.SetFrontPageDir("")
         End Try
     End Sub

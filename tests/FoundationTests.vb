@@ -10,6 +10,7 @@ Friend Module ProgramStart
         For Each Bundle In New String() {"Common_ClientVB", "Fax4Win_Client", "Fax4Win_VB"}
             Assert.True(Localized.LoadBundle(Bundle), Bundle)
         Next
+        Utilities.AppPath = FenreNo.My.MyProject.Application.Info.DirectoryPath   ' the program's folder
         Utilities.AppEXEName = "FenreNo.exe"
         Utilities.AppRelease = "1.00.000"
         Fax4WinBasics.Init(Utilities.AppEXEName, Utilities.AppRelease, 0)

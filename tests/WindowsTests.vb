@@ -147,18 +147,12 @@ Public Class WindowsTests
 
     <Fact>
     Public Sub AboutShowsTheDateOfTheClientLibraryBesideTheProgram()
-        Dim OldPath = Utilities.AppPath
-        ' The program's folder, as the start sets it; the stand-in is loaded from there.
-        Utilities.AppPath = FenreNo.My.MyProject.Application.Info.DirectoryPath
-        Try
-            Using About As New About
-                About.Show()
-                Dim Loaded = IO.File.GetLastWriteTime(IO.Path.Combine(Utilities.AppPath, "libNorvatoClient.so"))
-                Assert.Equal(Loaded.ToShortDateString(), About.ClientDllRevisionDate.Text)
-            End Using
-        Finally
-            Utilities.AppPath = OldPath
-        End Try
+        Using About As New About
+            About.Show()
+            ' The stand-in is loaded from the program's folder.
+            Dim Loaded = IO.File.GetLastWriteTime(IO.Path.Combine(Utilities.AppPath, "libNorvatoClient.so"))
+            Assert.Equal(Loaded.ToShortDateString(), About.ClientDllRevisionDate.Text)
+        End Using
     End Sub
 
     <Fact>
