@@ -186,4 +186,26 @@ Public Class WindowsTests
             Forms.Transmitter = Nothing
         End Try
     End Sub
+
+    <Fact>
+    Public Sub TrayMessagesFollowTheirLevel()
+        Dim Forms = Fax4WinTransmitter.My.MyProject.Forms, Shown As New List(Of String), PerLevel As New List(Of String), Kind As String = ""
+        Try
+            Utilities.RegSaveSetting("Server Connection", "Transmitter Hidden", "0")
+            AddHandler Forms.Transmitter.NotifyIcon1.BalloonTipShown, Sub() Shown.Add(Kind)
+            For Each Level In {"0", "1", "2"}        ' no tray messages, errors only, all
+                Utilities.RegSaveSetting("Server Connection", "Show System Tray Info", Level)
+                Shown.Clear()
+                For Each Kind In {"info", "warning", "error"}
+                    Fax4WinTransmitter.SystemTray.ExecCommand("BALLOON('Fax','" & Kind & "','" & Kind & "',1000")  ' as Xmit hands on the feedback
+                Next
+                PerLevel.Add(String.Join(" ", Shown))
+            Next
+            Assert.Equal({"", "error", "info warning error"}, PerLevel.ToArray())
+        Finally
+            Utilities.RegSaveSetting("Server Connection", "Transmitter Hidden", "")
+            Forms.Transmitter.NotifyIcon1.Visible = False
+            Forms.Transmitter = Nothing
+        End Try
+    End Sub
 End Class

@@ -67,7 +67,7 @@ Friend Module SystemTray
         MsgType = UCase(Mid(Command_Renamed, Pos, I - Pos))
         ' A non-numeric timeout gives 0.
         TimeOut = CInt(Val(Mid(Command_Renamed, I + 1)))
-        If Not TransmitterHidden() And InStr("02", ShowSystemTrayInfo()) > 0 Then
+        If Not TransmitterHidden() And InStr("12", ShowSystemTrayInfo()) > 0 Then
             ' Info and warning need setting "2". Error passes whenever the outer test does. Any
             ' other type shows without an icon, only under "2". The first matching branch wins.
             If InStr(1, MsgType, "INFO") > 0 And ShowSystemTrayInfo() = "2" Then
