@@ -9,6 +9,7 @@ done
 cp stubs/app.config "$OUT/SetSpoolerPrivileges.dll.config"
 cp -r 001_FenreNo/src/Bundles "$OUT/"
 cp "001_FenreNo/src/Cover Page.rtf" "$OUT/" # the default cover page a new profile copies
+cp "001_FenreNo/src/Country Codes.txt" "$OUT/" # the installed country calling codes (section "Country Codes")
 mkdir -p "$OUT/Temp" # the work folder that an installation provides beside the program
 CC="gcc -shared -fPIC -O1"
 $CC -o "$OUT/libNorvatoClient.so" stubs/native/nc_*.c -lpthread -ltiff -lz -ldl -lm -lcurl

@@ -61,7 +61,6 @@ Public Class ProfilesTests
     <Fact>
     Public Sub ProfileWrittenThroughItsPagesReadsBackAfterAReload()
         Dim Key As String = "Pages Profile"
-        Utilities.RegSaveSetting("Country Codes", "49", "Deutschland", HKLM) ' as installed
         Dim P As cProfiles = Fax4Win.Profiles()
         Profile.SetCurrProfileKey(Key, False, True)
         P.ReadValues(Key)
@@ -70,7 +69,12 @@ Public Class ProfilesTests
         P.TabProfileBilling.DefaultBillingCode.Text = "PRJ-7"
         P.TabProfileBilling.CountUpDown.Value = 8
         P.TabProfileAdvanced.DefPriority.SelectedIndex = 1
-        P.TabProfileAdvanced.PlusCountryCode.Text = "0049"
+        Dim Advanced = P.TabProfileAdvanced, LeaveMethod = GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each Typed In {"+999", "+43"}          ' an unknown code falls back to Germany's
+            Advanced.PlusCountryCode.Text = Typed
+            LeaveMethod.Invoke(Advanced.PlusCountryCode, {EventArgs.Empty})
+            Assert.Equal(If(Typed = "+43", "0043 (Österreich)", "0049 (Deutschland)"), Advanced.PlusCountryCode.Text & " " & Advanced.CountryNameLabel.Text)
+        Next
         P.TabProfileAdvanced.AreaCode.Text = "089"
         P.TabProfileAdvanced.UseAreaCode.Checked = True
         Assert.True(P.WriteValues(Key))
@@ -89,7 +93,7 @@ Public Class ProfilesTests
         Assert.Equal("PRJ-7", P.TabProfileBilling.DefaultBillingCode.Text)
         Assert.Equal(8D, P.TabProfileBilling.CountUpDown.Value)
         Assert.Equal(1, P.TabProfileAdvanced.DefPriority.SelectedIndex)
-        Assert.Equal("0049", P.TabProfileAdvanced.PlusCountryCode.Text)
+        Assert.Equal("0043 (Österreich)", P.TabProfileAdvanced.PlusCountryCode.Text & " " & P.TabProfileAdvanced.CountryNameLabel.Text)
         Assert.Equal("089", P.TabProfileAdvanced.AreaCode.Text)
         Assert.True(P.TabProfileAdvanced.UseAreaCode.Checked)
         Assert.Equal("night", Profile.SendNowOrNight(Key))

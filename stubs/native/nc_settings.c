@@ -8,6 +8,7 @@
 #define _GNU_SOURCE
 #include <ctype.h>
 #include <dirent.h>
+#include <dlfcn.h>
 #include <pthread.h>
 #include <stdio.h>
 #include <stdlib.h>
@@ -244,6 +245,29 @@ static int home(const char *section, const char *key)
     return h;
 }
 
+/* The section "Country Codes" that an installation writes (calling code without 00 -> country name)
+ * is served, for a code the store lacks, from "Country Codes.txt" beside this library: lines
+ * "code=name". malloc'd, NULL if absent. */
+static char *installed_country(const char *code)
+{
+    Dl_info di;
+    char line[256], *path, *s, *r = 0;
+    size_t n = strlen(code);
+    FILE *f;
+    if (!n || !dladdr((void *)installed_country, &di) || !di.dli_fname) return 0;
+    path = malloc(strlen(di.dli_fname) + 24);
+    strcpy(path, di.dli_fname);
+    s = strrchr(path, '/');
+    strcpy(s ? s + 1 : path, "Country Codes.txt");
+    if ((f = fopen(path, "r"))) {
+        while (!r && fgets(line, sizeof line, f))
+            if (!strncmp(line, code, n) && line[n] == '=') r = strndup(line + n + 1, strcspn(line + n + 1, "\r\n"));
+        fclose(f);
+    }
+    free(path);
+    return r;
+}
+
 /* hkey 0 reads the value's own hive first, then the other one */
 char *nc_get_setting(const char *section, const char *key, const char *def, int hkey)
 {
@@ -252,6 +276,7 @@ char *nc_get_setting(const char *section, const char *key, const char *def, int 
     sect_key(section, k);
     r = reg_read(h, k, key);
     if (!r && !hkey) r = reg_read(h == (int)HKCU ? HKLM : HKCU, k, key);
+    if (!r && section && !strcasecmp(section, "Country Codes")) r = installed_country(key);
     return r ? r : strdup(def ? def : "");
 }
 
