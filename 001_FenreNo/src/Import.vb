@@ -12,6 +12,7 @@ Module Import
         ShowCancelAlert = 1
     End Enum
     Public Const SW_SHOWNORMAL As Integer = 1
+    Public Const SW_HIDE As Integer = 0
     Public Const vbRightButton As Short = 2
 
     ''' <summary>

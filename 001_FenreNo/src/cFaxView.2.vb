@@ -351,6 +351,7 @@ Partial Friend Class cFaxView
         WMCom.IPC.Height = 1
         WMCom.IPC.Show()
         WMCom.IPC.Hide()
+        ShowWindow(WMCom.IPC.Handle.ToInt32, SW_HIDE) ' hidden for good: a window manager that got the show late maps it after Hide
         WMCom.IPC.Size = IpcSize
         WMCom.IPC.ResumeLayout(False)
         WMCom.IPC.Left = 5

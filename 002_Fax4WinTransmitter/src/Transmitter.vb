@@ -183,6 +183,7 @@ Friend Partial Class Transmitter
         Call IPC().Show()
 
         Call IPC().Hide()
+        ShowWindow(IPC().Handle.ToInt32, SW_HIDE) ' hidden for good: a window manager that got the show late maps it after Hide
 
         System.Windows.Forms.Application.DoEvents()
 
@@ -204,6 +205,7 @@ Friend Partial Class Transmitter
 
         Call Options().Show()
         Call Options().Hide()
+        ShowWindow(Options().Handle.ToInt32, SW_HIDE)
 
         Call Xmit.Init(AppEXEName, AppRelease, EndApplicationAsap)
 

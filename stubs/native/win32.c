@@ -315,7 +315,30 @@ static int window(intptr_t hwnd, const char *name)
 }
 
 int BringWindowToTop(intptr_t hwnd) { return window(hwnd, "Activate") >= 0; } /* a form comes up, active */
-int ShowWindow(intptr_t hwnd, int cmd) { return window(hwnd, cmd ? "Show" : "Hide") > 0; } /* 0 = SW_HIDE */
+/* SW_HIDE also withdraws the form's X window as ICCCM asks (Mono only unmaps it): a window manager
+ * that got its show late would map it after the hide, and leave it on screen. */
+static void withdraw(intptr_t hwnd)
+{
+    static void *x;
+    void *d;
+    unsigned long root, whole, *kids;
+    unsigned n;
+    if (!x && !(x = dlopen("libX11.so.6", RTLD_NOW))) return;
+    if (!(d = ((void *(*)(const char *))dlsym(x, "XOpenDisplay"))(0))) return;
+    if (((int (*)(void *, unsigned long, unsigned long *, unsigned long *, unsigned long **, unsigned *))
+         dlsym(x, "XQueryTree"))(d, hwnd, &root, &whole, &kids, &n)) {    /* the form's frame in Mono */
+        if (kids) ((int (*)(void *))dlsym(x, "XFree"))(kids);
+        ((int (*)(void *, unsigned long, int))dlsym(x, "XWithdrawWindow"))(d, whole, ((int (*)(void *))dlsym(x, "XDefaultScreen"))(d));
+    }
+    ((int (*)(void *))dlsym(x, "XCloseDisplay"))(d);
+}
+
+int ShowWindow(intptr_t hwnd, int cmd)    /* 0 = SW_HIDE */
+{
+    int was = window(hwnd, cmd ? "Show" : "Hide");
+    if (!cmd && was >= 0) withdraw(hwnd);
+    return was > 0;
+}
 
 /* the program's active form (there is no other process's window to know of) */
 intptr_t GetForegroundWindow(void)
