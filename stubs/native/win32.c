@@ -316,21 +316,25 @@ static int window(intptr_t hwnd, const char *name)
 
 int BringWindowToTop(intptr_t hwnd) { return window(hwnd, "Activate") >= 0; } /* a form comes up, active */
 /* SW_HIDE also withdraws the form's X window as ICCCM asks (Mono only unmaps it): a window manager
- * that got its show late would map it after the hide, and leave it on screen. */
+ * that got its show late would map it after the hide, and leave it on screen. The withdraw goes
+ * through Mono's own X connection, after the map and unmap that it may still hold unsent. */
 static void withdraw(intptr_t hwnd)
 {
     static void *x;
-    void *d;
+    void *d = 0, *k, *sd, *gc;
     unsigned long root, whole, *kids;
     unsigned n;
     if (!x && !(x = dlopen("libX11.so.6", RTLD_NOW))) return;
-    if (!(d = ((void *(*)(const char *))dlsym(x, "XOpenDisplay"))(0))) return;
-    if (((int (*)(void *, unsigned long, unsigned long *, unsigned long *, unsigned long **, unsigned *))
-         dlsym(x, "XQueryTree"))(d, hwnd, &root, &whole, &kids, &n)) {    /* the form's frame in Mono */
+    gc = M(threads_enter_gc_unsafe_region)(&sd);
+    if ((k = M(class_from_name)(M(image_loaded)("System.Windows.Forms"), "System.Windows.Forms", "XplatUIX11")))
+        M(field_static_get_value)(M(class_vtable)(M(domain_get)(), k), M(class_get_field_from_name)(k, "DisplayHandle"), &d);
+    M(threads_exit_gc_unsafe_region)(gc, &sd);
+    if (d && ((int (*)(void *, unsigned long, unsigned long *, unsigned long *, unsigned long **, unsigned *))
+              dlsym(x, "XQueryTree"))(d, hwnd, &root, &whole, &kids, &n)) {    /* the form's frame in Mono */
         if (kids) ((int (*)(void *))dlsym(x, "XFree"))(kids);
         ((int (*)(void *, unsigned long, int))dlsym(x, "XWithdrawWindow"))(d, whole, ((int (*)(void *))dlsym(x, "XDefaultScreen"))(d));
+        ((int (*)(void *))dlsym(x, "XFlush"))(d);
     }
-    ((int (*)(void *))dlsym(x, "XCloseDisplay"))(d);
 }
 
 int ShowWindow(intptr_t hwnd, int cmd)    /* 0 = SW_HIDE */
