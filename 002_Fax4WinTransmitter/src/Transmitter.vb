@@ -218,22 +218,26 @@ Friend Partial Class Transmitter
         End If
     End Sub
 
+    Dim FirstCreate As Boolean = True
+
     ''' <summary>
-    ''' Application.Run shows the main form, and its first show raises Load, which hides the
-    ''' window: the transmitter stays hidden until mPopRestore shows it.
+    ''' Application.Run shows the main form. Its first show creates the window, here while the
+    ''' form is still hidden, so that Mono does not map it at once, and raises Load (whose
+    ''' Visible = False Mono undoes).
     ''' </summary>
     Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
-        Dim FirstShow As Boolean = Not Created
+        If Not IsHandleCreated Then CreateHandle()
         MyBase.SetVisibleCore(value)
-        If FirstShow Then MyBase.SetVisibleCore(False)
     End Sub
 
     ''' <summary>
-    ''' A window manager that got that first show late maps the window after it was hidden, and
-    ''' activates it: it is hidden again.
+    ''' The form is hidden when the first show's Load is done, before Mono would map the window:
+    ''' the transmitter stays hidden, never mapped, until mPopRestore shows it.
     ''' </summary>
-    Private Sub Transmitter_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
-        If Not Visible Then MyBase.SetVisibleCore(True) : MyBase.SetVisibleCore(False)
+    Protected Overrides Sub OnCreateControl()
+        MyBase.OnCreateControl()
+        If FirstCreate Then MyBase.SetVisibleCore(False)
+        FirstCreate = False
     End Sub
 
     Private Sub Transmitter_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
