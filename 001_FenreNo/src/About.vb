@@ -143,7 +143,7 @@ StartSysInfoErr:
 		Dim KeyValSize As Integer
 
 		
-		rc = RegOpenKeyEx(KeyRoot, KeyName, 0, KEY_ALL_ACCESS, hKey) ' Open Registry Key
+		rc = RegOpenKeyEx(KeyRoot, KeyName, 0, KEY_QUERY_VALUE, hKey) ' Open Registry Key
 		
 		If rc <> ERROR_SUCCESS Then GoTo GetKeyError ' Handle Error
 		
@@ -177,7 +177,7 @@ StartSysInfoErr:
 				' A DWORD is little-endian, so bytes are read last to first to build the hex
 				' string most-significant first.
 				For i = Len(tmpVal) To 1 Step -1 ' Convert Each Bit
-					KeyVal = KeyVal & Hex(Asc(Mid(tmpVal, i, 1))) ' Build Value Char By Char
+					KeyVal = KeyVal & Microsoft.VisualBasic.Right("0" & Hex(Asc(Mid(tmpVal, i, 1))), 2) ' Build Value Char By Char
 				Next 
 				KeyVal = VB6.Format("&h" & KeyVal) ' Convert Double Word To String
 		End Select
