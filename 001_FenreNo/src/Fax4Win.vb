@@ -29,6 +29,7 @@ Module Fax4Win
 	''''''''' Speichert, ob das Berichtsfenster schon sichtbar war (nur dann wird der Bericht erzeugt)
 	Public ReportFormLoaded As Boolean
 	Public SendFaxFormLoaded As Boolean
+	Private ReadOnly GetJobsLock As New Object
 #End Region
 
     ''' <summary>
@@ -259,7 +260,7 @@ L0:
         ' an ein paar Klicks für verschiedene Jobs das Versenden...
         ' ...öffnen, kann es vorkommen, daß die Daten von mehreren Jobs überschrieben...
         ' ...werden, das Verhalten ist nicht schön anzuschauen!
-        SyncLock (New Object)
+        SyncLock GetJobsLock
 
             Try
 
@@ -290,7 +291,7 @@ L0:
                     ShowedNodeKey, Year_Renamed, WeekNumber, DayNumber)
                     DeleteArray(ShowedNodeKey)
                 Else
-                    cGetJobs(ExecutionStep, GetJobDataCallBack, _
+                    GetJobs = cGetJobs(ExecutionStep, GetJobDataCallBack, _
                         YieldCallBack, YieldArgument, Year_Renamed, WeekNumber, DayNumber)
                 End If
 
