@@ -835,7 +835,7 @@ Module Fax4WinBasics
                         CountLabel = VB6.Format((CDbl(Job.CountSucceeded + Job.CountFailed + Job.CountCancelled) / CDbl(Job.CountTotal)), "0.0%")
                         If CountLabel = "100,0%" Then CountLabel = "100%"
                     Else
-                        CountLabel = "100,0%"
+                        CountLabel = "100%"
                     End If
                     rc = CountLabel & " " & JobStateTipCancelling
                 Case Else
