@@ -37,7 +37,7 @@ Public Class Form_CoverSheetEditor
         For Each font As FontFamily In Fonts.Families
             Me.ToolStripComboBox_FontName.Items.Add(font.Name)
         Next
-        ' These are only presets; any whole size from 0 to 255 can also be typed, see the
+        ' These are only presets; any whole size from 1 to 255 can also be typed, see the
         ' TextUpdate handler.
         Me.ToolStripComboBox_FontSize.Items.AddRange(New String() { _
             "8", "9", "10", "11", _
@@ -69,6 +69,7 @@ Public Class Form_CoverSheetEditor
     End Sub
 
     Private Sub ToolStripButton_TextBold_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton_TextBold.Click
+        If RichTextBox_CoverSheet.SelectionFont Is Nothing Then Return
         Dim FontStyle As FontStyle = RichTextBox_CoverSheet.SelectionFont.Style
         If (FontStyle And FontStyle.Bold) > 0 Then
             'Remove Bold
@@ -83,6 +84,7 @@ Public Class Form_CoverSheetEditor
     End Sub
 
     Private Sub ToolStripButton_Italic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton_TextItalic.Click
+        If RichTextBox_CoverSheet.SelectionFont Is Nothing Then Return
         Dim FontStyle As FontStyle = RichTextBox_CoverSheet.SelectionFont.Style
         If (FontStyle And FontStyle.Italic) > 0 Then
             'Remove Italic
@@ -97,6 +99,7 @@ Public Class Form_CoverSheetEditor
     End Sub
 
     Private Sub ToolStripButton_Underline_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton_TextUnderline.Click
+        If RichTextBox_CoverSheet.SelectionFont Is Nothing Then Return
         Dim FontStyle As FontStyle = RichTextBox_CoverSheet.SelectionFont.Style
         If (FontStyle And FontStyle.Underline) > 0 Then
             'Remove Underline
@@ -111,6 +114,7 @@ Public Class Form_CoverSheetEditor
     End Sub
 
     Private Sub ToolStripButton_Strikethrough_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton_TextStrikethrough.Click
+        If RichTextBox_CoverSheet.SelectionFont Is Nothing Then Return
         Dim FontStyle As FontStyle = RichTextBox_CoverSheet.SelectionFont.Style
         If (FontStyle And FontStyle.Strikeout) > 0 Then
             'Remove Strikeout
@@ -125,6 +129,7 @@ Public Class Form_CoverSheetEditor
     End Sub
 
     Private Sub ToolStripButton_IncreaseFontSize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton_IncreaseFontSize.Click
+        If RichTextBox_CoverSheet.SelectionFont Is Nothing Then Return
         With RichTextBox_CoverSheet
             ' Grows by one point up to 72; e.g. 71.5 becomes 72, and 72 stays 72.
             .SelectionFont = New Font(.SelectionFont.Name, Math.Min(.SelectionFont.Size + 1, 72), .SelectionFont.Style, .SelectionFont.Unit)
@@ -133,6 +138,7 @@ Public Class Form_CoverSheetEditor
     End Sub
 
     Private Sub ToolStripButton_DecreaseFontSize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton_DecreaseFontSize.Click
+        If RichTextBox_CoverSheet.SelectionFont Is Nothing Then Return
         With RichTextBox_CoverSheet
             ' Shrinks by one point down to 6; e.g. 6.5 becomes 6.
             .SelectionFont = New Font(.SelectionFont.Name, Math.Max(.SelectionFont.Size - 1, 6), .SelectionFont.Style, .SelectionFont.Unit)
@@ -141,6 +147,7 @@ Public Class Form_CoverSheetEditor
     End Sub
 
     Private Sub ToolStripComboBox_FontName_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripComboBox_FontName.SelectedIndexChanged
+        If RichTextBox_CoverSheet.SelectionFont Is Nothing Then Return
         With RichTextBox_CoverSheet
             ' UpdateSelectionInfo shows the font read back, which selects it here again; Mono still
             ' reads the old font of a selection made by the user, so that would undo the choice.
@@ -154,7 +161,7 @@ Public Class Form_CoverSheetEditor
         Dim size As Byte
         ' Byte.TryParse accepts only whole numbers 0 to 255, so partial or decimal input like
         ' "10." is ignored until it parses.
-        If Byte.TryParse(ToolStripComboBox_FontSize.Text, size) Then
+        If Byte.TryParse(ToolStripComboBox_FontSize.Text, size) AndAlso size > 0 AndAlso RichTextBox_CoverSheet.SelectionFont IsNot Nothing Then
             With RichTextBox_CoverSheet
                 ' The font name comes from the name combo box, not from the current selection.
                 .SelectionFont = New Font(ToolStripComboBox_FontName.Text, size, .SelectionFont.Style, .SelectionFont.Unit)
@@ -390,12 +397,14 @@ Public Class Form_CoverSheetEditor
             Dim picwgoal, pichgoal As Integer
             Try
                 picwgoal = GetRTFKeywordIntegerValue(rtf, RTF_Keyword_PICWGOAL, idx)
+                If picwgoal = 0 Then picwgoal = CInt(picw * RTF_PicDimensionToGoal)
             Catch ex As Exception
                 'calculate
                 picwgoal = CInt(picw * RTF_PicDimensionToGoal)
             End Try
             Try
                 pichgoal = GetRTFKeywordIntegerValue(rtf, RTF_Keyword_PICHGOAL, idx)
+                If pichgoal = 0 Then pichgoal = CInt(pich * RTF_PicDimensionToGoal)
             Catch ex As Exception
                 'calculate
                 pichgoal = CInt(pich * RTF_PicDimensionToGoal)
@@ -415,9 +424,9 @@ Public Class Form_CoverSheetEditor
                     picscalexCurrent = frm.Scaling.Width
                     picscaleyCurrent = frm.Scaling.Height
                     ' New goal from the chosen percent; picw 5080 at 50 gives 1440 twips. The
-                    ' keyword search starts after the length of "\pict".
-                    rtf = SetRTFKeywordValue(rtf, RTF_Keyword_PICWGOAL, Math.Truncate(picw * picscalexCurrent * RTF_PicDimensionToGoal / 100), RTF_Keyword_PICT.Length)
-                    rtf = SetRTFKeywordValue(rtf, RTF_Keyword_PICHGOAL, Math.Truncate(pich * picscaleyCurrent * RTF_PicDimensionToGoal / 100), RTF_Keyword_PICT.Length)
+                    ' keyword search starts right after the "\pict" keyword of the picture.
+                    rtf = SetRTFKeywordValue(rtf, RTF_Keyword_PICWGOAL, Math.Truncate(picw * picscalexCurrent * RTF_PicDimensionToGoal / 100), idx + RTF_Keyword_PICT.Length)
+                    rtf = SetRTFKeywordValue(rtf, RTF_Keyword_PICHGOAL, Math.Truncate(pich * picscaleyCurrent * RTF_PicDimensionToGoal / 100), idx + RTF_Keyword_PICT.Length)
                     RichTextBox_CoverSheet.SelectedRtf = rtf
                 End If
             End Using
