@@ -92,6 +92,9 @@ Friend Module FrontPage
         PtrPtr = PtrObject.AddrOfPinnedObject
         ReturnPtr = cStrNCaseReplace(TextBuffer, 0, PtrPtr.ToInt32)
         PtrObject.Free()
+        Replacements = CType(Runtime.InteropServices.Marshal.PtrToStructure(ReplacementsPtr, GetType(StringReplacement)), StringReplacement)
+        Runtime.InteropServices.Marshal.DestroyStructure(ReplacementsPtr, GetType(StringReplacement))
+        Runtime.InteropServices.Marshal.FreeHGlobal(ReplacementsPtr)
 
         If ReturnPtr Then
             ReturnCount = ReturnCount + Replacements.MatchCount
@@ -111,7 +114,8 @@ Friend Module FrontPage
         Dim FrontPageLen As Integer
         Dim WrittenBytes As Integer
         ' Returns an empty string on success, otherwise a localized reason. Any runtime error
-        ' jumps to L0, which shows a message box even when Silent is set and returns Nothing.
+        ' jumps to L0, which releases open files, shows a message box unless Silent is set and
+        ' returns the error text.
         On Error GoTo L0
 
         Dim i As Integer
@@ -205,6 +209,7 @@ Friend Module FrontPage
                         ' The file was opened without sharing, so the handle must be closed before
                         ' Rtf2Tiff can read it.
                         CloseHandle(FrontPageFileHnd)
+                        FrontPageFileHnd = 0
 
                         TiffResult = Rtf2Tiff(TempResultFileName, TiffFileName, BorderLeftMM, BorderTopMM, BorderRightMM, BorderBottomMM, UseHighRes, PrinterName)
                         If TiffResult <> 0 Then
@@ -222,7 +227,12 @@ Friend Module FrontPage
         Exit Function
 
 L0:
-        MsgBox("Generating cover sheet failed (" & ErrorToString() & ").", vbOKOnly, "FenreNo - fax cover sheet")
+        Fail = "Generating cover sheet failed (" & ErrorToString() & ")."
+        If FrontPageFileHnd > 0 Then CloseHandle(FrontPageFileHnd)
+        If FrontPageIfstream > 0 Then Call ifstreamDelete(FrontPageIfstream)
+        If Len(TempResultFileName) > 0 Then Call DeleteFile(TempResultFileName)
+        If Not Silent Then MsgBox(Fail, vbOKOnly, "FenreNo - fax cover sheet")
+        GenerateTiff = Fail
     End Function
     ''' <summary>
     ''' Lists file names in FolderName that match FilePattern, without the path. A failed search
