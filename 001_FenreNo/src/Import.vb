@@ -108,7 +108,7 @@ Module Import
 
 
     Public Declare Function TokenizeMultiLineString Lib "NorvatoClient.dll" Alias "?tokenizeMultiLineString@@YGFJPBD00H@Z" _
-                                            (ByVal cbAddress As Integer, ByVal MultiLineString As String, ByVal ValueSeparator As String, ByVal RowSeparator As String, Optional ByRef TrimValues As Integer = 1) As Short
+                                            (ByVal cbAddress As Integer, ByVal MultiLineString As String, ByVal ValueSeparator As String, ByVal RowSeparator As String, Optional ByVal TrimValues As Integer = 1) As Short
 
 
     Public Declare Function cBeautifyCallNumber Lib "NorvatoClient.dll" Alias "?beautifyCallNumber@@YGPADPBDH@Z" (ByVal CallNumber As String, Optional ByVal flags As Integer = 0) As Integer
@@ -146,7 +146,7 @@ Module Import
     ''' <summary>
     ''' Year_Renamed and Week are outputs written back through ByRef.
     ''' </summary>
-    Public Declare Function GetWeekYear Lib "NorvatoClient.dll" Alias "?getWeekYear@@YGHPAH0JH@Z" (ByRef Year_Renamed As Integer, ByRef Week As Integer, Optional ByVal Time_t As Integer = 0, Optional ByRef No53InJanuary As Integer = 1) As Integer
+    Public Declare Function GetWeekYear Lib "NorvatoClient.dll" Alias "?getWeekYear@@YGHPAH0JH@Z" (ByRef Year_Renamed As Integer, ByRef Week As Integer, Optional ByVal Time_t As Integer = 0, Optional ByVal No53InJanuary As Integer = 1) As Integer
 
     Public Declare Function cStrClone Lib "NorvatoClient.dll" Alias "?myStrClone@@YGPADPBDG@Z" (ByVal vbString As String, ByVal StringLen As Short) As Integer
     Public Declare Function StrLen Lib "NorvatoClient.dll" Alias "?mystrlen@@YGHPBD@Z" (ByVal cString As Integer) As Integer
@@ -189,7 +189,7 @@ Module Import
     Public Declare Function AllocatedMem Lib "NorvatoClient.dll" Alias "?AllocatedMem@@YGHXZ" () As Integer
 
 
-    Public Declare Function Minus Lib "NorvatoClient.dll" Alias "?ulMinus@@YGJ_J0@Z" (ByVal Minuend As Integer, ByVal Subtrahend As Integer) As Short
+    Public Declare Function Minus Lib "NorvatoClient.dll" Alias "?ulMinus@@YGJ_J0@Z" (ByVal Minuend As Long, ByVal Subtrahend As Long) As Short
 
     ''' <summary>
     ''' A result of 32 or less signals an error; any value above 32 means success.
@@ -262,7 +262,7 @@ Module Import
     Public Declare Function GetWindowText Lib "user32" Alias "GetWindowTextA" (ByVal hwnd As Integer, ByVal lpString As String, ByVal cch As Integer) As Integer
     Public Declare Function ShowWindow Lib "user32" (ByVal hwnd As Integer, ByVal nCmdShow As Integer) As Integer
     Public Declare Function cGetCWD Lib "msvcrt" Alias "_getcwd" (ByVal Directory As String, ByVal DirLen As Integer) As Integer
-    Public Declare Function KCreateThread Lib "kernel32" Alias "CreateThread" (ByRef lpThreadAttributes As SECURITY_ATTRIBUTES, ByVal dwStackSize As Integer, ByRef lpStartAddress As Integer, ByRef lpParameter As Integer, ByVal dwCreationFlags As Integer, ByRef lpThreadId As Integer) As Integer
+    Public Declare Function KCreateThread Lib "kernel32" Alias "CreateThread" (ByRef lpThreadAttributes As SECURITY_ATTRIBUTES, ByVal dwStackSize As Integer, ByVal lpStartAddress As Integer, ByRef lpParameter As Integer, ByVal dwCreationFlags As Integer, ByRef lpThreadId As Integer) As Integer
     Public Declare Function cGetShortPathName Lib "kernel32" Alias "GetShortPathNameA" (ByVal lpszLongPath As String, ByVal lpszShortPath As String, cchBuffer As Integer) As Integer
     Public Declare Function cGetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
     Public Declare Function GetFileAttributes Lib "kernel32" Alias "GetFileAttributesA" (ByVal lpFileName As String) As Integer
@@ -295,7 +295,7 @@ Module Import
     ''' may share the file, and OPEN_ALWAYS opens an existing file or creates an empty one. On
     ''' failure it returns INVALID_HANDLE_VALUE, which is -1, not 0.
     ''' </summary>
-    Public Declare Function OpenOrCreateFile Lib "kernel32" Alias "CreateFileA" (ByVal lpFileName As String, Optional ByVal dwDesiredAccess As Integer = GENERIC_READ, Optional ByVal dwShareMode As Integer = FILE_SHARE_READ, Optional ByRef lpSecurityAttributes As Integer = 0, Optional ByVal dwCreationDisposition As Integer = OPEN_ALWAYS, Optional ByVal dwFlagsAndAttributes As Integer = FILE_ATTRIBUTE_NORMAL, Optional ByVal hTemplateFile As Integer = 0) As Integer
+    Public Declare Function OpenOrCreateFile Lib "kernel32" Alias "CreateFileA" (ByVal lpFileName As String, Optional ByVal dwDesiredAccess As Integer = GENERIC_READ, Optional ByVal dwShareMode As Integer = FILE_SHARE_READ, Optional ByVal lpSecurityAttributes As Integer = 0, Optional ByVal dwCreationDisposition As Integer = OPEN_ALWAYS, Optional ByVal dwFlagsAndAttributes As Integer = FILE_ATTRIBUTE_NORMAL, Optional ByVal hTemplateFile As Integer = 0) As Integer
     ''' <summary>
     ''' These are write defaults: the file is not shared, and CREATE_ALWAYS truncates an existing
     ''' file to zero length. On failure it returns -1, not 0.
@@ -305,7 +305,7 @@ Module Import
     ''' lpBuffer is a single Integer passed by address, so this declaration can read at most 4 bytes
     ''' per call.
     ''' </summary>
-    Public Declare Function ReadFile Lib "kernel32" (ByVal hFile As Integer, ByRef lpBuffer As Integer, ByVal nNumberOfBytesToRead As Integer, ByRef lpNumberOfBytesRead As Integer, Optional ByRef lpOverlapped As Integer = 0) As Integer
+    Public Declare Function ReadFile Lib "kernel32" (ByVal hFile As Integer, ByRef lpBuffer As Integer, ByVal nNumberOfBytesToRead As Integer, ByRef lpNumberOfBytesRead As Integer, Optional ByVal lpOverlapped As Integer = 0) As Integer
     ''' <summary>
     ''' With FILE_END the distance is measured from the end of the file. On failure the result is
     ''' &amp;HFFFFFFFF, which is -1 as an Integer, so check GetLastError to tell a failure from a
@@ -331,10 +331,10 @@ Module Import
     Public Const STANDARD_RIGHTS_READ = (READ_CONTROL)
     Public Const STANDARD_RIGHTS_WRITE = (READ_CONTROL)
     ''' <summary>
-    ''' This constant has no type, so it is a Boolean. Converted for an Integer access mask, True
-    ''' becomes -1, which is &amp;HFFFFFFFF with every access bit set.
+    ''' This constant combines the standard read rights with query, enumerate and notify access,
+    ''' without SYNCHRONIZE.
     ''' </summary>
-    Public Const KEY_READ = True 'Sonst klappt's nicht!
+    Public Const KEY_READ = ((STANDARD_RIGHTS_READ Or KEY_QUERY_VALUE Or KEY_ENUMERATE_SUB_KEYS Or KEY_NOTIFY) And (Not SYNCHRONIZE)) 'Sonst klappt's nicht!
     Public Const KEY_WRITE = True 'Sonst klappt's nicht!
     Public Const REG_SZ As Short = 1
     Public Const WM_LBUTTONDOWN = &H201

@@ -184,9 +184,9 @@ int myatoi(const char *s)
     return (int)strtol(s, 0, 10);
 }
 
-int16_t ulMinus(int a, int b)
+int16_t ulMinus(long long a, long long b)
 {
-    long long d = (long long)a - b;
+    long long d = a - b;
     return (int16_t)(d > 32767 ? 32767 : d < -32768 ? -32768 : d);
 }
 
@@ -272,10 +272,10 @@ void nc_week_year(int64_t t, int flag, int *year, int *week)
     *week = w;
 }
 
-int getWeekYear(int *year, int *week, int t, int *flag)
+int getWeekYear(int *year, int *week, int t, int flag)
 {
     int y, w;
-    nc_week_year(t, flag && *flag, &y, &w);
+    nc_week_year(t, flag, &y, &w);
     if (year) *year = y;
     if (week) *week = w;
     return 0;
