@@ -296,7 +296,7 @@ ErrorHandler:
 		' adds a fix value in case the view has a scrollbar -
 		' has to be a much more exacting way of determining whether there's a scrollbar
 		HasScroller = Import.GetWindowLong(LV.Handle.ToInt32, -16)
-		If (HasScroller And -1) <> 0 Then
+		If (HasScroller And &H200000) <> 0 Then
 			RestSpace = RestSpace - 20
 		End If
 
