@@ -55,12 +55,10 @@ Module Localized
                          Alias "?Fax4WinLocal_memcpy@@YGPAXPAX0H@Z" _
                          (ByVal cString As Integer) As Integer
     Public Sub Init(ByRef PrimaryLocale As String)
-        ' The locale is switched only when its first two letters differ from the user's primary
-        ' locale. For example, "de_DE" is compared as "de". This must happen before the
+        ' The locale is set every time, also when it matches the user's primary locale, so a
+        ' switch back from another language takes effect. This must happen before the
         ' GetLocalized calls below so they return the chosen language.
-        If GetUserPrimaryLocale() <> Left(PrimaryLocale, 2) Then
-            cSetLocale(PrimaryLocale)
-        End If
+        cSetLocale(PrimaryLocale)
 
         Dim Temp As String
         Dim TempArray() As String
@@ -448,7 +446,7 @@ Err_Proc:
         Else
             ' With no entries, the result carries the key wrapped in ??? markers, so a missing
             ' translation is visible.
-            ReDim InternalArray(1)
+            ReDim InternalArray(0)
             InternalArray(0) = "???" + Key + "???"
         End If
 
@@ -467,15 +465,15 @@ Err_Proc:
         documentsDir = System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData)
         If Len(documentsDir) > 0 Then
             ' A path containing ProgramData, in any letter case, is returned unchanged. Otherwise
-            ' an All Users documents folder is appended, using the German folder name when the
-            ' path already contains "dokumente". An empty path gives "".
+            ' the documents folder beside it in the All Users profile is used, with the German
+            ' folder name when the path already contains "dokumente". An empty path gives "".
             If InStr(1, LCase(documentsDir), LCase("ProgramData")) > 0 Then
                 ret = documentsDir
             Else
                 If InStr(1, LCase(documentsDir), "dokumente") > 0 Then
-                    ret = documentsDir & "\All Users\Dokumente"
+                    ret = System.IO.Path.GetDirectoryName(documentsDir) & "\Dokumente"
                 Else
-                    ret = documentsDir & "\All Users\Documents"
+                    ret = System.IO.Path.GetDirectoryName(documentsDir) & "\Documents"
                 End If
             End If
         End If
