@@ -151,10 +151,11 @@ Module mod_ODBC
 		Try
 			Dim oConnection As New OdbcConnection("dsn=" & iODBC_DSN)
 			oConnection.Open() 'open the dbase-connection
-			Dim oCommand As New OdbcCommand("SELECT * FROM [systables$]", oConnection)
-			Dim oReader As OdbcDataReader = oCommand.ExecuteReader
+			Dim oReader As OdbcDataReader = Nothing
 
 			Try
+				Dim oCommand As New OdbcCommand("SELECT * FROM [systables$]", oConnection)
+				oReader = oCommand.ExecuteReader
 
 				While oReader.Read
 
