@@ -3,6 +3,7 @@ Module mod_test
 
 	Private Declare Function SQLDataSources Lib "ODBC32.DLL" (ByVal henv As Integer, ByVal fDirection As Short, ByVal szDSN As String, ByVal cbDSNMax As Short, ByRef pcbDSN As Short, ByVal szDescription As String, ByVal cbDescriptionMax As Short, ByRef pcbDescription As Short) As Short
 	Private Declare Function SQLAllocEnv Lib "ODBC32.DLL" (ByRef env As Integer) As Short
+	Private Declare Function SQLFreeEnv Lib "ODBC32.DLL" (ByVal env As Integer) As Short
 
 	Private Const SQL_SUCCESS As Integer = 0
 	Private Const SQL_FETCH_NEXT As Integer = 1
@@ -43,6 +44,7 @@ Module mod_test
 				End If
 
 			End While
+			SQLFreeEnv(henv)
 		End If
 	End Sub
 
