@@ -44,11 +44,13 @@ ShowError:
 		'ermittelt die Grösse von iText, angezeigt im Controls-Font
 
 		Try
-			If (iFont Is Nothing) Then
-				Return iControl.CreateGraphics.MeasureString(iText, iControl.Font).Height
-			Else
-				Return iControl.CreateGraphics.MeasureString(iText, iFont).Height
-			End If
+			Using g As System.Drawing.Graphics = iControl.CreateGraphics()
+				If (iFont Is Nothing) Then
+					Return g.MeasureString(iText, iControl.Font).Height
+				Else
+					Return g.MeasureString(iText, iFont).Height
+				End If
+			End Using
 		Catch ex As Exception
 			Return (18) 'default
 		End Try
