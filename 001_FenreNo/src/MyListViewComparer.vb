@@ -60,8 +60,8 @@ Public Class MyListViewComparer
 			iLV.Sorting = SortOrder.Ascending
 		End If
 		
-		m_CompareAsDateTime = ListViewUtils.CompareAsDateTime(iLV, column_number)
-		m_CanNumeric = ListViewUtils.CanNumeric(iLV, column_number)
+		m_CompareAsDateTime = ListViewUtils.CompareAsDateTime(iLV, m_ColumnNumber)
+		m_CanNumeric = ListViewUtils.CanNumeric(iLV, m_ColumnNumber)
 	End Sub
 	
 	Public Sub New(ByVal column_number As Integer, ByVal iLV As System.Windows.Forms.ListView)
@@ -79,8 +79,8 @@ Public Class MyListViewComparer
 			iLV.Sorting = SortOrder.Ascending
 		End If
 		
-		m_CompareAsDateTime = ListViewUtils.CompareAsDateTime(iLV, column_number)
-		m_CanNumeric = ListViewUtils.CanNumeric(iLV, column_number)
+		m_CompareAsDateTime = ListViewUtils.CompareAsDateTime(iLV, m_ColumnNumber)
+		m_CanNumeric = ListViewUtils.CanNumeric(iLV, m_ColumnNumber)
 	End Sub
 	
 	Public Sub DoColumnClick(ByVal iColumnIndex As Short)
