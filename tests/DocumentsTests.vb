@@ -96,6 +96,9 @@ Public Class DocumentsTests
             Profile.SetFrontPageFileName("")
             Assert.Equal("Cover Page.rtf", Profile.FrontPageFileName())
             Assert.Contains("[Subject]", IO.File.ReadAllText(IO.Path.Combine(Covers, "Cover Page.rtf")))
+            ' A stored cover page that is gone gives way to the default one already there.
+            Profile.SetFrontPageFileName("gone.rtf")
+            Assert.Equal("Cover Page.rtf", Profile.FrontPageFileName())
         Finally
             Profile.SetFrontPageDir("")
         End Try

@@ -428,6 +428,8 @@ Public Function FrontPageFileName( _
 					FileName = DefaultFileName
 				End If
 			End If
+		Else
+			FileName = DefaultFileName
 		End If
 		
 		' The settled name is stored as a bare file name.
@@ -1604,8 +1606,7 @@ End Sub
 
 Public Function DefaultDataDir() As String
 	Dim baseFolder As String = Trim(Utilities.RegGetSetting("Options", "Default Data Dir", "", 0))
-	Dim dataDir As String = baseFolder & "\FenreNo"
-	If Import.DirIsWritable(dataDir) = 0 Then
+	If Import.DirIsWritable(baseFolder) = 0 Then
 		baseFolder = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Personal)
 		If Microsoft.VisualBasic.Right(baseFolder, Len("Dokumente")) = "Dokumente" Then
 			baseFolder = Microsoft.VisualBasic.Left(baseFolder, Len(baseFolder) - Len("Dokumente") - 1)
