@@ -138,7 +138,7 @@ Friend Class ProfileAdvanced
 		Favourites.Text = Profile.FavouriteDistriList(ProfileKey)
 		' Text in der Toolbar
 		TextInToolBar.CheckState = CShort(Profile.TextInToolBar(ProfileKey))
-		If TextInToolBar.CheckState <> CInt(Fax4Win.FaxView().Menu_ToolbarStyle.Checked) Then
+		If (TextInToolBar.CheckState = System.Windows.Forms.CheckState.Checked) <> Fax4Win.FaxView().Menu_ToolbarStyle.Checked Then
 			Fax4Win.FaxView().Menu_ToolbarStyle.Checked = TextInToolBar.CheckState
 			Fax4Win.FaxView().Menu_ToolbarStyle_Click(Nothing, New System.EventArgs())
 		End If
@@ -181,8 +181,8 @@ Friend Class ProfileAdvanced
 				SendToNorvato.CheckState = System.Windows.Forms.CheckState.Checked
 				If Not FileExists(link_filename) Then result = CreateLink(link_target, link_filename, GetLocalized("Fax4Win.Profile.Advanced.SendTo.Link_Comment", "%1", "%2", "%3"), "", "")
 			Else
+				SendToNorvato.CheckState = System.Windows.Forms.CheckState.Unchecked
 				If FileExists(link_filename) Then
-					SendToNorvato.CheckState = System.Windows.Forms.CheckState.Unchecked
 					result = DeleteFile(link_filename)
 				End If
 			End If
@@ -237,7 +237,7 @@ Friend Class ProfileAdvanced
 		Profile.SetFavouriteDistriList(Favourites.Text, ProfileKey)
 		' Text in der Toolbar
 		Profile.SetTextInToolBar(TextInToolBar.CheckState, ProfileKey)
-		If TextInToolBar.CheckState <> CInt(Fax4Win.FaxView().Menu_ToolbarStyle.Checked) Then
+		If (TextInToolBar.CheckState = System.Windows.Forms.CheckState.Checked) <> Fax4Win.FaxView().Menu_ToolbarStyle.Checked Then
 			Fax4Win.FaxView().Menu_ToolbarStyle.Checked = TextInToolBar.CheckState
 			Fax4Win.FaxView().Menu_ToolbarStyle_Click(Nothing, New System.EventArgs())
 		End If
@@ -254,9 +254,8 @@ Friend Class ProfileAdvanced
 		
 		If SendToNorvato.Enabled Then
 			link_target = AppPath & "\PrintToFax4Win.exe"
-			' This path is built from UserProfileDirectory() plus "\SendTo", while ReadValues uses
-			' the SendTo special folder.
-			link_filename = UserProfileDirectory() & "\SendTo\" & GetLocalized("Fax4Win.Profile.Advanced.SendTo.Link_Filename", "%1", "%2", "%3")
+			' This path is built from the SendTo special folder, as in ReadValues.
+			link_filename = System.Environment.GetFolderPath(Environment.SpecialFolder.SendTo) & "\" & GetLocalized("Fax4Win.Profile.Advanced.SendTo.Link_Filename", "%1", "%2", "%3")
 			If SendToNorvato.CheckState = System.Windows.Forms.CheckState.Checked Then
 				If Not FileExists(link_filename) Then CreateLink(link_target, link_filename, GetLocalized("Fax4Win.Profile.Advanced.SendTo.Link_Comment", "%1", "%2", "%3"), "", "")
 			Else
