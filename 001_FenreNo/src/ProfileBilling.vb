@@ -153,6 +153,8 @@ Friend Class ProfileBilling
     End Sub
 
     Private Sub CountUpDown_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CountUpDown.ValueChanged
+        If IsInitializing Then Exit Sub
+        Profiles.Changed()
 
     End Sub
     Private Sub MandatoryBillingCode_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MandatoryBillingCode.CheckStateChanged
