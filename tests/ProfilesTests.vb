@@ -180,6 +180,21 @@ Public Class ProfilesTests
     End Sub
 
     <Fact>
+    Public Sub FrontPageMarginsAreCappedAndStoredForTheEditedProfile()
+        Dim Key As String = "Margins Profile"
+        Dim Page As ProfileFrontPage = Fax4Win.Profiles().TabProfileFrontPage
+        Page.ReadValues(Key)
+        ' A long margin is capped by the page width (210) less the opposite margin.
+        Page.Margin_Renamed(2).Text = "10"
+        Page.Margin_Renamed(0).Text = "123456"
+        GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Page.Margin_Renamed(0), {EventArgs.Empty})
+        Assert.Equal("200", Page.Margin_Renamed(0).Text)
+        ' The profile edited is not the current one; the margins go to it all the same.
+        Page.WriteValues(Key)
+        Assert.StartsWith("200;", Profile.FrontPageMargins(Key))
+    End Sub
+
+    <Fact>
     Public Sub BlackListSearchHandsTheProfilesDialogBack()
         Dim P As cProfiles = Fax4Win.Profiles()
         P.ReadValues()

@@ -42,7 +42,7 @@ Friend Class ProfileFrontPage
             Label16.Enabled = False
             UseOverlayTrayNumber.Enabled = False
         Else
-            UseOverlayTrayNumber.SelectedIndex = Profile.UseOverlayTrayNumber("")
+            UseOverlayTrayNumber.SelectedIndex = Profile.UseOverlayTrayNumber(ProfileKey)
             UseOverlay.Enabled = True
             If UseOverlay.CheckState Then
                 Label16.Enabled = True
@@ -107,7 +107,7 @@ Friend Class ProfileFrontPage
         Left = Val(Margin_Renamed(1).Text)
         Width = Val(Margin_Renamed(2).Text)
         Height = Val(Margin_Renamed(3).Text)
-        Profile.SetFrontPageMargins(Top, Left, Width, Height, "")
+        Profile.SetFrontPageMargins(Top, Left, Width, Height, ProfileKey)
         Profile.SetSenderName(SenderName.Text, ProfileKey)
         Profile.SetSenderDepartment(SenderDepartment.Text, ProfileKey)
         Profile.SetSenderCompany(SenderCompany.Text, ProfileKey)
@@ -308,8 +308,8 @@ StepOut:
 
     Private Sub Margin_Renamed_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Margin_Renamed.Leave
         Dim Index As Short = Margin_Renamed.GetIndex(eventSender)
-        Dim Pos1 As Integer
-        Dim Pos2, MaxValue As Integer
+        Dim Pos1 As Double
+        Dim Pos2, MaxValue As Double
         Pos1 = Val(Margin_Renamed(Index).Text)
         Select Case Index
             Case 0
@@ -326,9 +326,9 @@ StepOut:
                 MaxValue = 297
         End Select
         ' Each margin is capped by the opposite one: 0 and 2 share 210, 1 and 3 share 297. For
-        ' example, 0 = 150 and 2 = 80 gives Min(150, 210 - 80) = 130. CShort throws if a value is
-        ' outside the Short range.
-        Margin_Renamed(Index).Text = VB6.Format(Utilities.Min(CShort(Pos1), CShort(MaxValue - Pos2)), "0")
+        ' example, 0 = 150 and 2 = 80 gives Min(150, 210 - 80) = 130. The values are compared as
+        ' Double, so long entries do not overflow.
+        Margin_Renamed(Index).Text = VB6.Format(Math.Min(Pos1, MaxValue - Pos2), "0")
     End Sub
 
     Private Sub ButtonPreView_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonPreView.Click
