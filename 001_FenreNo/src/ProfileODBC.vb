@@ -77,6 +77,8 @@ Public Class ProfileODBC
 
             Loop
 
+            SQLFreeEnv(henv)
+
         End If
 
         If iSelectedText <> "" Then
@@ -219,6 +221,7 @@ L0:
 
 L0:
         Me.Cursor = Cursors.Default
+        If Err.Number <> 0 Then MsgBox(Err.Description)
 
     End Sub
 
@@ -266,6 +269,7 @@ L0:
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If isInizialisized = False Then Exit Sub
+        If cmb_DNS.SelectedItem Is Nothing Then Exit Sub
         ShowResult(mod_ODBC.getSystables(cmb_DNS.SelectedItem.ToString))
     End Sub
 
@@ -323,6 +327,10 @@ L0:
 
     <DllImport("ODBC32.DLL", CharSet:=CharSet.Ansi, SetLastError:=True)> _
     Private Shared Function SQLAllocEnv(ByRef env As Integer) As Short
+    End Function
+
+    <DllImport("ODBC32.DLL", CharSet:=CharSet.Ansi, SetLastError:=True)> _
+    Private Shared Function SQLFreeEnv(ByVal env As Integer) As Short
     End Function
 
 
