@@ -35,7 +35,7 @@ Partial Friend Class cReportForm
     Public Sub Menu_SendtoThis_PopUp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Menu_SendtoThis_PopUp.Click
         Dim CallNumber_Info(0) As CallNumber_Info
         If FinalReport.FocusedItem Is Nothing Then
-            MsgBox(Localized.GetLocalized("Fax4Win.Report.ReSendJob.SelectRecipient.Caption", "%1", "%2", "%3"), MsgBoxStyle.Information, Localized.GetLocalized("Fax4Win.Report.ReSendJob.SelectRecipient.Caption", "%1", "%2", "%3"))
+            MsgBox(Localized.GetLocalized("Fax4Win.Report.ReSendJob.SelectRecipient.Msg", "%1", "%2", "%3"), MsgBoxStyle.Information, Localized.GetLocalized("Fax4Win.Report.ReSendJob.SelectRecipient.Caption", "%1", "%2", "%3"))
             Exit Sub
         End If
         CallNumber_Info(0).CallNumber = FinalReport.FocusedItem.Text
