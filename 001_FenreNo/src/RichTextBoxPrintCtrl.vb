@@ -30,10 +30,15 @@ Public Class RichTextBoxPrintCtrl
     ByVal lpDeviceName As String, ByVal lpOutput As Int32, _
     ByVal lpInitData As Int32) As Int32
     End Function
+
+    <DllImport("gdi32.dll", SetLastError:=True, EntryPoint:="DeleteDC")> _
+    Private Shared Function DeleteDC(ByVal hdc As Int32) As Boolean
+    End Function
 #End Region
 
     Private _PrintWidth As Int32
     Private _PrintHeight As Int32
+    Private _TargetDC As Int32
 
     Property PrintWidth() As Int32
         Get
@@ -130,12 +135,24 @@ Public Class RichTextBoxPrintCtrl
         ' Set the target device and the line width of the text
         SendMessage(Me.Handle, EM_SETTARGETDEVICE, hDC, widthTwips)
 
+        ' Release the previous target device context
+        If _TargetDC <> 0 Then DeleteDC(_TargetDC)
+        _TargetDC = hDC
+
         ' Refresh the control
         Invalidate()
 
         Return widthTwips
 
     End Function
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        MyBase.Dispose(disposing)
+        If _TargetDC <> 0 Then
+            DeleteDC(_TargetDC)
+            _TargetDC = 0
+        End If
+    End Sub
 
     Private Structure POINT
         Public x As Int32
