@@ -240,6 +240,7 @@ L0:
         If SendFaxForm.WindowState = FormWindowState.Minimized Then
             SendFaxForm.WindowState = System.Windows.Forms.FormWindowState.Normal
         End If
+        ReturnValue = Successful
         Return ReturnValue
 
     End Function
@@ -527,7 +528,7 @@ L0:
                         End If
                         .RecipientList_Add(Ptr, .CallNumberComment.Text, False)
                     Else
-                        Error_Renamed = Localized.GetLocalized("Fax4Win.SendFax.Error.FaxNumberInvalid", Ptr)
+                        Error_Renamed = Localized.GetLocalized("Fax4Win.SendFax.Error.FaxNumberInvalid", .CallNumber.Text)
                         ' In quiet mode an invalid number is listed under the marker number 0000
                         ' with the raw value.
                         If QuietProcessing Then .RecipientList_Add("0000", Value, True)
@@ -794,6 +795,7 @@ ErrHandler:
                     If .Columns.Count - 1 >= I Then
                         DummyValue = StrClone(.Columns(I).Text, -1)
                     Else
+                        If .Items.Count = 0 Then GoTo ExitRoutine
                         I = 0
                         .FocusedItem = .Items(0)
                     End If
@@ -807,7 +809,7 @@ ErrHandler:
                     Exit Do
                 Else
                     If .Columns.Count - 1 >= I Then
-                        DummyValue = StrClone(.FocusedItem.SubItems.Item(I - 1).Text, -1)
+                        DummyValue = StrClone(.FocusedItem.SubItems.Item(I).Text, -1)
                         Exit Do
                     Else
                         ' Past the last column, reading moves to column 0 of the next row. After
