@@ -174,6 +174,16 @@ Public Class DocumentsTests
         Assert.Equal(2, F.RecipientList.Items.Count)
         F.Menu_DropAllRecipients_Click(Nothing, EventArgs.Empty)
         F.DistriFromFile.ListEmpty()
+        ' Quiet, a bad number first in the list and without a comment is still listed, as 0000.
+        IO.File.WriteAllText(Csv, "12" & vbLf & "089 7654321,Bob" & vbLf)
+        F.DistriFromFile.LoadFileName(Csv)
+        Answered(Sub() F.DistriFromFile.AddAllToRecipientList(True))
+        Dim Listed As New List(Of String)
+        For Each Item As ListViewItem In F.RecipientList.Items : Listed.Add(Item.Text) : Next
+        Listed.Sort()
+        Assert.Equal({"0000", "0897654321"}, Listed)
+        F.Menu_DropAllRecipients_Click(Nothing, EventArgs.Empty)
+        F.DistriFromFile.ListEmpty()
         F.Hide()
     End Sub
 

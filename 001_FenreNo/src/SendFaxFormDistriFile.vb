@@ -146,7 +146,8 @@ RueckgabeWert:
     ''' <summary>
     ''' Adds every subfolder of iFolder to the combo box and the tree, recursing depth-first. A
     ''' folder is skipped if its upper-cased name contains "GAL" or "GLOBAL ADDRESS LIST", or if it
-    ''' is not shown as an Outlook address book. A folder whose properties cannot be read is kept.
+    ''' is not shown as an Outlook address book. A folder whose name cannot be read is skipped; one
+    ''' whose other properties cannot be read is kept.
     ''' </summary>
     Private Sub readOutlookFolders(ByRef iFolder As Object, ByVal node As TreeNode, ByRef level As Integer)
         Dim x As Object
@@ -168,9 +169,14 @@ RueckgabeWert:
                 Catch ex As Exception
 
                 End Try
-                addOutlookFolder(x.Name)
+                Try
+                    folderName = x.Name
+                Catch ex As Exception
+                    GoTo weiter
+                End Try
+                addOutlookFolder(folderName)
                 OpenTree.Enabled = True
-                node.Nodes.Add(x.Name)
+                node.Nodes.Add(folderName)
                 node.Expand()
                 ' newNode counts only the children actually added, so node.Nodes(newNode) is the
                 ' node created just above.
@@ -336,6 +342,7 @@ RueckgabeWert:
             End If
 
 WeiterKontakt:
+            On Error GoTo -1
         Next item
 WeiterKontakt2:
         folder = Nothing
@@ -987,6 +994,8 @@ getFileListMarkedCount_Exception:
                                 LV.SubItems.Add("")
                             End If
                             FileList.Items.RemoveAt(i + 1)
+                        ElseIf FileList.Items(0).SubItems.Count < 2 Then
+                            FileList.Items(0).SubItems.Add("")
                         End If
                         ' Rejected entries gather at the top and stay selected, so the user can
                         ' see which ones were not taken.
