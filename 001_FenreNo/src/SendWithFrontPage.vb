@@ -482,9 +482,22 @@ TestConfig:
 	End Function
 
 	Private Sub OverlayFileName_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OverlayFileName.Enter
+		Dim Filled As Boolean
+		Dim OverlayState As System.Windows.Forms.CheckState
+		Dim TrayIndex As Integer
 		On Error GoTo OverlayFileName_Enter_Error
 
+		' Keep the choice already made in the control across the refill
+		Filled = UseOverlayTrayNumber.Items.Count > 0
+		OverlayState = UseOverlay.CheckState
+		TrayIndex = UseOverlayTrayNumber.SelectedIndex
 		FillOverlayComboBox()
+		If Filled And UseOverlayTrayNumber.Items.Count > 0 Then
+			UseOverlay.CheckState = OverlayState
+			If TrayIndex >= 0 And TrayIndex < UseOverlayTrayNumber.Items.Count Then
+				UseOverlayTrayNumber.SelectedIndex = TrayIndex
+			End If
+		End If
 
 OverlayFileName_Enter_Exit: 
 		Exit Sub
@@ -651,9 +664,8 @@ OverlayFileName_Enter_Error:
 				' Margins must hold at least four ";"-separated values or indexing throws, and Val
 				' turns a non-numeric value into 0. The same applies to the call below.
 				Result = FrontPage.GenerateTiff(Replacements, FrontPageFileName, OverlayTiffName, Val(Margins(0)), Val(Margins(1)), Val(Margins(2)), Val(Margins(3)), UseHighRes, "Norvato", Silent)
-				' The tray number is the list index plus one, so it matches only while the list
-				' holds trays 1 to 5 in order with none skipped.
-				res = Profile.OverlayTrayFileName(UseOverlayTrayNumber.SelectedIndex + 1)
+				' The tray number is looked up from the list index, skipping trays without a file.
+				res = Profile.OverlayTrayFileName(OverlayTrayForIndex(UseOverlayTrayNumber.SelectedIndex))
 
 				Import.TiffOverlay(OverlayTiffName, res, TiffFileName)
 
@@ -666,6 +678,25 @@ OverlayFileName_Enter_Error:
 			End If
 		End If
 		GenerateFrontPageTiff = Result
+	End Function
+
+	Private Function OverlayTrayForIndex(ByVal Index As Integer) As Integer
+		Dim i As Integer
+		Dim Count As Integer
+		Dim TrayFile As String
+		Count = 0
+		For i = 1 To 5
+			TrayFile = Profile.OverlayTrayFileName(i)
+			If TrayFile.Length > 0 Then
+				If TrayFile.Substring(TrayFile.LastIndexOf("\") + 1).Length > 0 Then
+					If Count = Index Then
+						Return i
+					End If
+					Count = Count + 1
+				End If
+			End If
+		Next
+		Return Index + 1
 	End Function
 
 	Private Sub SendWithFrontPage_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
