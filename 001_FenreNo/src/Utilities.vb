@@ -178,7 +178,8 @@ Module Utilities
 		
 		cBuffer = cIfstreamGetDelimitedBinary(Stream, BytesRead, 10)
 		If cBuffer Then
-			Buffer = cStr2bStr(cBuffer)
+			Buffer = cStr2bStr(cBuffer, BytesRead)
+			DeleteArray(cBuffer)
 			ifstreamGetDelimitedBinary = 0
 		Else
 			Buffer = ""
@@ -471,7 +472,7 @@ Module Utilities
 		If Length > 0 Then
 			ShortPathName = New String(vbNullChar, Length + 1)
 			cGetShortPathName(LongPathName, ShortPathName, Length)
-			GetShortPathName = ShortPathName
+			GetShortPathName = Left(ShortPathName, InStr(ShortPathName, vbNullChar) - 1)
 		Else
 			GetShortPathName = ""
 		End If
@@ -747,7 +748,7 @@ LView_ClearColumnHeaderIcons_Err:
 					' every row.
 					If (LV.Items.Count Mod 53) = 1 Then SendFaxForm().SB_StatusText.Text = Localized.GetLocalized("Fax4Win.SendFax.StatusBar.LoadingListView", LV.Items.Count, "%2", "%3") & "  "
 					If CurrCol < 2 Then
-						Do While (LV.Columns.Count - 1 - FoundColNum) > 0
+						Do While (LV.Columns.Count - 2 - FoundColNum) > 0
 							LV.Columns(FoundColNum + 1).Text = LV.Columns(FoundColNum + 1).Text & LV.Columns(FoundColNum + 2).Text
 							LV.Columns.RemoveAt(FoundColNum + 2)
 							ColNum = SendFaxForm().DistriFromFile.GetFileList().Items.Count - 1
@@ -996,6 +997,7 @@ LView_ClearColumnHeaderIcons_Err:
 		' The list ends with an empty entry, and the loop stops at the first empty name.
 		Do Until Len(Dlls(i)) = 0
 			strEntry = Dlls(i)
+			DllPath = ""
 			' The error code is cleared first so GetLastError afterwards reflects this load
 			' attempt only.
 			SetLastError(0)
@@ -1073,9 +1075,10 @@ LView_ClearColumnHeaderIcons_Err:
 		Dim Length As Short
 		
 		GetEnvironmentString = ""
-		Length = GetEnvironmentVariable("Path", GetEnvironmentString, Len(GetEnvironmentString))
+		Length = GetEnvironmentVariable(Variable, GetEnvironmentString, Len(GetEnvironmentString))
 		GetEnvironmentString = New String(vbNullChar, Length)
-		Length = GetEnvironmentVariable("Path", GetEnvironmentString, Len(GetEnvironmentString))
+		Length = GetEnvironmentVariable(Variable, GetEnvironmentString, Len(GetEnvironmentString))
+		GetEnvironmentString = Left(GetEnvironmentString, Length)
 	End Function
 
 	Public Sub ShowTiff(ByRef FileName As String)
@@ -1719,9 +1722,9 @@ DefValue:
 		Dim OldValue As String
 	
 		OldValue = ""
-		' Access mask 2 is KEY_SET_VALUE. The key's default value is overwritten with "#" as a
-		' probe and put back when the write succeeded.
-		If RegOpenKeyEx(HKEY_LOCAL_MACHINE, Path, 0, 2, KeyHandle) = 0 Then
+		' Access mask 3 is KEY_QUERY_VALUE or KEY_SET_VALUE. The key's default value is
+		' overwritten with "#" as a probe and put back when the write succeeded.
+		If RegOpenKeyEx(HKEY_LOCAL_MACHINE, Path, 0, 3, KeyHandle) = 0 Then
 			RegQueryValue(KeyHandle, "", "", ExtValLen)
 			If ExtValLen > 0 Then
 				OldValue = New String(vbNullChar, ExtValLen)
@@ -1752,9 +1755,13 @@ DefValue:
 	Public Function getTextWidth(ByRef iControl As System.Windows.Forms.Control, ByVal iText As String, Optional ByRef iFont As System.Drawing.Font = Nothing) As Single
 		Try
 			If iFont Is Nothing Then
-				getTextWidth = iControl.CreateGraphics.MeasureString(iText, iControl.Font).Width
+				Using g As System.Drawing.Graphics = iControl.CreateGraphics
+					getTextWidth = g.MeasureString(iText, iControl.Font).Width
+				End Using
 			Else
-				getTextWidth = iControl.CreateGraphics.MeasureString(iText, iFont).Width
+				Using g As System.Drawing.Graphics = iControl.CreateGraphics
+					getTextWidth = g.MeasureString(iText, iFont).Width
+				End Using
 			End If
 		Catch ex As Exception
 			' If measuring fails, 8 pixels per character is assumed, for example 24 for "abc".

@@ -82,7 +82,7 @@ int16_t CreateLink(const char *target, const char *link, const char *desc, const
 
 /* ---------- line reader ---------- */
 
-typedef struct { FILE *f; int last; } ifs_t;
+typedef struct { FILE *f; } ifs_t;
 
 int ifstreamNew(const char *file)
 {
@@ -93,7 +93,6 @@ int ifstreamNew(const char *file)
     if (!f) return 0;
     s = malloc(sizeof *s);
     s->f = f;
-    s->last = 0;
     return nc_handle(s);
 }
 
@@ -125,14 +124,12 @@ int ifstreamGetDelimitedText(int h, int32_t *n, char delim)
     return nc_handle(line);
 }
 
-/* the next line with its delimiter; owned by the stream (the caller does not free it) */
+/* the next line with its delimiter; n = its bytes; 0 at the end */
 int ifstreamGetDelimitedBinary(int h, int32_t *n, char delim)
 {
     ifs_t *s;
     char *line = readline_(h, n, delim, &s);
-    if (!line) return 0;
-    nc_release(s->last);
-    return s->last = nc_handle(line);
+    return line ? nc_handle(line) : 0;
 }
 
 int ifstreamDelete(int *h)
@@ -140,7 +137,6 @@ int ifstreamDelete(int *h)
     ifs_t *s = h ? nc_ptr(*h) : 0;
     if (!s) return -1;
     fclose(s->f);
-    nc_release(s->last);
     nc_release(*h);
     *h = 0;
     return 0;
