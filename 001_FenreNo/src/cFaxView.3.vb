@@ -117,10 +117,10 @@ Partial Friend Class cFaxView
             If Options.Visible Then Options.Hide()
         End If
 		
-        ' Only CloseReason.None and WindowsShutDown rank below MdiFormClosing, so only those
-        ' reasons keep the window alive while the send form is shown. The window is then hidden,
+        ' CloseReason.None and WindowsShutDown rank below MdiFormClosing; those reasons and
+        ' UserClosing keep the window alive while the send form is shown. The window is then hidden,
         ' not closed.
-        If UnloadMode < System.Windows.Forms.CloseReason.MdiFormClosing And SendFaxFormLoaded Then
+        If (UnloadMode < System.Windows.Forms.CloseReason.MdiFormClosing Or UnloadMode = System.Windows.Forms.CloseReason.UserClosing) And SendFaxFormLoaded Then
             If SendFaxForm.Visible Then
                 SendFaxForm.Activate()
                 Cancel = True
