@@ -18,7 +18,7 @@ Partial Friend Class cFaxView
 
         ' Or evaluates both sides. When the throttle is active and the time has not come, the
         ' click does nothing and shows no message.
-        If IsReloadThrottleDisabled() Or DateAndTime.Timer >= Defined Then
+        If IsReloadThrottleDisabled() Or DateAndTime.Timer >= Defined Or DateAndTime.Timer < Profile.LastGeneralReload(ProfileName) Then
             Dim Result As Integer
 
             With WMCom.IPC
@@ -40,6 +40,7 @@ Partial Friend Class cFaxView
 
     Public Sub Menu_SaveImage_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Menu_SaveImage.Click
         ' This needs a focused job. The image path is read from the second subitem's Tag.
+        If JobList.FocusedItem Is Nothing Then Exit Sub
         SaveTiffFile(JobList.FocusedItem.SubItems(1).Tag, "")
     End Sub
 
