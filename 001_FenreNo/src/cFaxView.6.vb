@@ -217,6 +217,7 @@ Partial Friend Class cFaxView
             JobList_SelectionChanged()
             onSelectionChanged = False
             If SelectionHasChanged Then
+                SelectionHasChanged = False
                 JobList_ItemSelectionChanged(sender, e)
             End If
             SelectionHasChanged = False
