@@ -617,10 +617,10 @@ Fax4WinSetFocus:
         AnyLoadProfile = WMCom.SendMessage("Any.LoadProfile=" & ProfileKey, Recipient, "")
     End Function 'AnyLoadProfile 
     Public Function AnyError(ByRef ErrorText As String, Optional ByRef Recipient As Integer = 0) As Integer
-        AnyError = WMCom.SendMessage("Any.Error=" & ErrorText, Recipient, "")
+        AnyError = WMCom.SendMessage("Any.Error(" & ErrorText & ")", Recipient, "")
     End Function 'AnyError 
     Public Function AnyInfo(ByRef InfoText As String, Optional ByRef Recipient As Integer = 0) As Integer
-        AnyInfo = WMCom.SendMessage("Any.Info=" & InfoText, Recipient, "")
+        AnyInfo = WMCom.SendMessage("Any.Info(" & InfoText & ")", Recipient, "")
     End Function 'AnyInfo 
     Public Function AnyXmitQuiescing(Optional ByRef Recipient As Integer = 0) As Integer
         AnyXmitQuiescing = WMCom.SendMessage("Any.Xmit.Quiescing", Recipient, "")
@@ -683,8 +683,10 @@ Fax4WinSetFocus:
             If Recipient = 0 Then
                 If UCase(Action) = "END" Then
                     XmitAction = 1
+                    Exit Function
                 ElseIf UCase(Action) = "PING" Then
                     XmitAction = WMCom.SendMessage("Xmit." + Action, 0, XmitTag)
+                    Exit Function
                 Else
                     StartTransmitter()
                     Recipient = WMCom.TransmitterHWND()
