@@ -156,6 +156,7 @@ Public Class ProfilesTests
                                 O.cmbLang.SelectedItem = Localized.getLANG_Name("en_GB")
                                 O.Proxy.Text = "proxy.local"
                                 O.ProxyPort.Text = "8080"
+                                O.UpDown1.Value = 3
                                 O.cmdApply_Click(O.cmdApply, EventArgs.Empty)
                             End Sub)
             Assert.Equal("en_GB", Localized.getStoredLangCode())
@@ -167,6 +168,7 @@ Public Class ProfilesTests
             Assert.Equal("proxy.local", O.Proxy.Text)
             Assert.Equal("8080", O.ProxyPort.Text)
             Assert.True(O._HttpsProxy_2.Checked)
+            Assert.Equal(3D, O.UpDown1.Value)
             ' A code the program does not know reads back as none.
             Utilities.RegSaveSetting("Options", "Locale", "xx_XX", HKCU)
             Assert.Equal("", Localized.getStoredLangCode())
@@ -176,6 +178,7 @@ Public Class ProfilesTests
             Utilities.RegSaveSetting("Server Connection", "Proxy:Port", "")
             Utilities.RegSaveSetting("Server Connection", "Use Proxy", "1") ' as when none is stored
             Utilities.RegSaveSetting("Options", "Do Not Start Transmitter", "")
+            Utilities.RegSaveSetting("Server Connection", "Gen.Reload Min.Interval (Minutes)", "")
         End Try
     End Sub
 

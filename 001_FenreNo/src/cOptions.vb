@@ -38,8 +38,13 @@ Friend Class cOptions
         LoadServerConf()
         ServerConfLoading = False
         ' AutoReload_CheckStateChanged returns early while IsInitializing is still true, so the
-        ' auto-run controls are set here directly.
+        ' auto-run and interval controls are set here directly.
         SetAutoRunEnDisabled(AutoReload.CheckState = 1 And DoCanWriteToAutoRun)
+        Dim SetColor As Integer = &H80000011
+        If AutoReload.CheckState = 1 Then SetColor = &H80000012
+        Label12.ForeColor = System.Drawing.ColorTranslator.FromOle(SetColor)
+        Label7.ForeColor = System.Drawing.ColorTranslator.FromOle(SetColor)
+        UpDown2.Enabled = (AutoReload.CheckState = 1)
     End Sub
 
     'move form into display midlle
@@ -194,7 +199,7 @@ ERR_fillLangCombo:
         IndividualTiffViewer.Text = RegGetSetting("Server Connection", "Individual Tiff Viewer", "", 0)
 
         ' min reload interval settings
-        Value = 1
+        Value = CInt(Val(RegGetSetting("Server Connection", "Gen.Reload Min.Interval (Minutes)", "1", 0)))
         UpDown1.Value = CDec(lMax(Value, 1))
 
         ' auto reload interval settings
@@ -359,7 +364,7 @@ ERR_fillLangCombo:
             Else
                 ' A failed unregister reverts the radio without a message.
                 If Not XmitSetStartAtLogon(False) Then
-                    StartTransmitterOnLogon.Item(0).Checked = True
+                    StartTransmitterOnLogon.Item(1).Checked = True
                 End If
             End If
         End If
@@ -684,7 +689,6 @@ ErrProxy_TextChanged:
 
     Private Sub _HttpsProxy_2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _HttpsProxy_2.CheckedChanged
 
-        LangMSGWasShowed = True ' Debug
     End Sub
 
     Private Sub _UseWindowsTiffViewer_0_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _UseWindowsTiffViewer_0.CheckedChanged
