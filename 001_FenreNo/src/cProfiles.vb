@@ -275,7 +275,7 @@ ErrorHandler:
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         If KeyCode = System.Windows.Forms.Keys.C And (Shift = 2) Then
-            My.Computer.Clipboard.SetText(UserCombo.SelectedText)
+            If Len(UserCombo.SelectedText) > 0 Then My.Computer.Clipboard.SetText(UserCombo.SelectedText)
             Shift = 0
         End If
 
