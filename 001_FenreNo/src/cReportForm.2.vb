@@ -185,13 +185,13 @@ Partial Friend Class cReportForm
         ' KeyCode is still nonzero only for Up or Down when the focus is not already at the end of
         ' the list.
         If KeyCode Then
-            ListViewFocus(2) = Me.FinalReport.Items.Item(Me.FinalReport.FocusedItem.Index + AddIndex)
+            ListViewFocus(3) = Me.FinalReport.Items.Item(Me.FinalReport.FocusedItem.Index + AddIndex)
             ' A plain arrow key moves the selection anchor with the focus. Shift keeps the anchor,
             ' defaulting to the first item.
             If Shift = 0 Then
-                ListViewStart(2) = ListViewFocus(2)
-            ElseIf ListViewStart(2) Is Nothing Then
-                ListViewStart(2) = Me.FinalReport.Items(0)
+                ListViewStart(3) = ListViewFocus(3)
+            ElseIf ListViewStart(3) Is Nothing Then
+                ListViewStart(3) = Me.FinalReport.Items(0)
             End If
         End If
     End Sub
