@@ -158,6 +158,9 @@ Public Class DocumentsTests
             F.AddManual.PerformClick()
         Next
         Assert.Equal(2, F.RecipientList.Items.Count)
+        ' Ctrl+C in the number box with nothing selected copies nothing.
+        F.CallNumber.SelectionLength = 0
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F.CallNumber, {New KeyEventArgs(Keys.Control Or Keys.C)})
         ' what Recipients > Save writes (Menu_SaveDistribution_Click, after its file dialog), plus a bad number
         Dim Csv As String = IO.Path.Combine(Dir(), "list.csv")
         Utilities.ListView2File(F.RecipientList.Handle.ToInt32, Csv, 1, ",", 0, 0)

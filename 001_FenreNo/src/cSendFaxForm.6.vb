@@ -360,7 +360,7 @@ L0:
         Dim Shift As Short = eventArgs.KeyData \ &H10000
 
         If KeyCode = System.Windows.Forms.Keys.C And Shift = System.Windows.Forms.Keys.Control \ &H10000 Then
-            My.Computer.Clipboard.SetText(CallNumber.SelectedText)
+            If Len(CallNumber.SelectedText) > 0 Then My.Computer.Clipboard.SetText(CallNumber.SelectedText)
             Shift = 0
         End If
     End Sub
@@ -577,7 +577,7 @@ L0:
         End If
         size = size / 1024.0#
         SB_FileSize.Text = Localized.GetLocalized("Fax4Win.SendFax.StatusBar.FileSize", size.ToString(FmtStr), "%2", "%3") & "  "
-        SB_FileSize.Visible = True
+        SB_FileSize.Visible = size > 0
 L0:
     End Sub
 #End Region
