@@ -10,10 +10,11 @@ Friend Class ProxyAuthentication
        Private Declare Function AsyncGetProxyAuth Lib "NorvatoClient.dll" Alias "?fax4winAsyncGetProxyAuth@@YGHPBD@Z" (ByVal TriedUserPasswordString As String) As Integer
        Dim Cancelled As Boolean = False
 	Dim PreparedForNTLM As Boolean = True
+	Dim DomainRowHeight As Short
 	Private Sub ProxyAuthentication_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		' OK stays disabled until TextChanged sees a user name.
 		OKButton.Enabled = False
-		PreparedForNTLM = True
+		PreparedForNTLM = (StoreAuthorization.Top <> Domain.Top)
 	End Sub
 	Private Sub OKButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKButton.Click
 		Dim UserPasswordString As String
@@ -85,7 +86,8 @@ Friend Class ProxyAuthentication
            ' Dy is the height of the domain row. For example, Domain.Top 100 and
            ' StoreAuthorization.Top 124 give 24, so hiding the domain moves the checkbox and
            ' buttons up by 24 and shrinks the form by 24.
-           Dy = StoreAuthorization.Top - Domain.Top
+           If PreparedForNTLM Then DomainRowHeight = StoreAuthorization.Top - Domain.Top
+           Dy = DomainRowHeight
            ' PreparedForNTLM records the current layout, so the shift is applied only when the
            ' mode changes. Repeated calls with the same mode leave the layout alone.
            If NTLM And Not PreparedForNTLM Then
