@@ -9,6 +9,9 @@ Friend Partial Class Transmitter
 	<DllImport("NorvatoClient.dll", SetLastError:=True)> Private Shared Sub doCrash()
 	End Sub
 
+	<DllImport("user32.dll", SetLastError:=True)> Private Shared Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
+	End Function
+
 	Public CancelIndex As Integer
 	Public ReportIndex As Integer
 	Public TransmitIndex As Integer
@@ -32,7 +35,10 @@ Friend Partial Class Transmitter
 		Dim bm As Bitmap
         bm = CType(Icons.Images.Item(iKey), Bitmap)
         Dim h As IntPtr = bm.GetHicon()
-        Dim retVal As System.Drawing.Icon = System.Drawing.Icon.FromHandle(h)
+        Dim tmpIcon As System.Drawing.Icon = System.Drawing.Icon.FromHandle(h)
+        Dim retVal As System.Drawing.Icon = CType(tmpIcon.Clone(), System.Drawing.Icon)
+        tmpIcon.Dispose()
+        DestroyIcon(h)
         Return retVal
     End Function
 
@@ -314,6 +320,8 @@ doNothing:
             ' DefaultButton2 makes "No" the default answer, so pressing Enter does not exit.
             If MsgBox(GetLocalized("Xmit.ReallyExit.Msg"), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, GetLocalized("Xmit.ReallyExit.Caption")) = vbYes Then
                 Me.NotifyIcon1.Visible = False
+                ' Marks the close as an end, so Transmitter_FormClosing does not only hide.
+                EndApplicationAsap = 1
                 Me.Close()
                 End
             End If

@@ -4,8 +4,8 @@
  * libraries, the INI reader, the registry key functions (on Mono's registry folders), the user
  * name and ShellExecute do the real work on this machine. The windows here are the program's own
  * WinForms windows: bringing one to the front, showing it and asking for the active one act on them
- * through the Mono runtime (nc_lists.c); the other window, printer and device-context functions
- * are plain, since there is no Win32 window manager. */
+ * through the Mono runtime (nc_lists.c), and an icon is freed in libgdiplus; the other window,
+ * printer and device-context functions are plain, since there is no Win32 window manager. */
 #define _GNU_SOURCE
 #include <dirent.h>
 #include <dlfcn.h>
@@ -352,6 +352,16 @@ intptr_t GetForegroundWindow(void)
     intptr_t r = h ? *(intptr_t *)M(object_unbox)(h) : 0;
     M(threads_exit_gc_unsafe_region)(gc, &sd);
     return r;
+}
+
+/* an icon from Bitmap.GetHicon, which under Mono is a libgdiplus image: freed there */
+int DestroyIcon(intptr_t icon)
+{
+    static int (*dispose)(intptr_t);
+    void *g;
+    if (!dispose && (g = dlopen("libgdiplus.so.0", RTLD_NOW)))
+        dispose = (int (*)(intptr_t))dlsym(g, "GdipDisposeImage");
+    return icon && dispose && !dispose(icon);
 }
 
 /* ---------------- user32, gdi32, winspool: plain (no Win32 windows, printers or DCs here) ---------------- */
