@@ -326,7 +326,7 @@ Module Utilities
 		Dim Message As String
 		Message = Localized.GetLocalized("Fax4Win.IPCom.ComWithXmitFailed.Msg", "%1", "%2", "%3")
 		MsgBoxFailedXmitIPC = Message
-		If Not Silent And VB.Timer - LastMsgBoxFailedXmitIPC > 30 And VB.Timer - LastStartXmitFailed > 1 Then
+		If Not Silent And (VB.Timer - LastMsgBoxFailedXmitIPC + 86400) Mod 86400 > 30 And (VB.Timer - LastStartXmitFailed + 86400) Mod 86400 > 1 Then
 			MsgBox(Message, vbCritical Or vbOKOnly, Localized.GetLocalized("Fax4Win.IPCom.ComWithXmitFailed.Caption", "%1", "%2", "%3"))
 			LastMsgBoxFailedXmitIPC = VB.Timer
 		End If
@@ -365,7 +365,7 @@ Module Utilities
 							Application.DoEvents()
 							Sleep(100)
 							XmitHWND = LastTransmitterHWND()
-						Loop Until XmitHWND <> 0 Or VB.Timer - Timeout > 5
+						Loop Until XmitHWND <> 0 Or (VB.Timer - Timeout + 86400) Mod 86400 > 5
 						If XmitHWND = 0 Then
 							Return 1
 						End If
@@ -375,7 +375,7 @@ Module Utilities
 					' The missing-executable box appears at most once per 5 seconds.
 					' LastStartXmitFailed is set on every failure and throttles
 					' MsgBoxFailedXmitIPC.
-					If VB.Timer - LastMsgBoxStartXmitFailed > 5 Then
+					If (VB.Timer - LastMsgBoxStartXmitFailed + 86400) Mod 86400 > 5 Then
 						MsgBox( _
 							Localized.GetLocalized( _
 								"Fax4Win.XmitExeNotFound.Msg",  _

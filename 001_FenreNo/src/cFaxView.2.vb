@@ -401,7 +401,7 @@ Partial Friend Class cFaxView
                         Do
                             System.Windows.Forms.Application.DoEvents()
                             Threading.Thread.Sleep(250)
-                        Loop Until Microsoft.VisualBasic.DateAndTime.Timer - WMCom.IPC().GetOtherEndStillAskingUser >= 10 Or Not WMCom.IPC().GetOtherEndIsAskingUser
+                        Loop Until (Microsoft.VisualBasic.DateAndTime.Timer - WMCom.IPC().GetOtherEndStillAskingUser + 86400) Mod 86400 >= 10 Or Not WMCom.IPC().GetOtherEndIsAskingUser
                         SendFaxFormAppendNeedClose = Not WMCom.IPC().GetOtherEndDidAppend
                     End If
 
