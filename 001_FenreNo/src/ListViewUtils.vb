@@ -293,10 +293,9 @@ ErrorHandler:
 			End If
 		Next
 
-		' adds a fix value in case the view has a scrollbar -
-		' has to be a much more exacting way of determining whether there's a scrollbar
-		HasScroller = Import.GetWindowLong(LV.Handle.ToInt32, -16)
-		If (HasScroller And &H200000) <> 0 Then
+		' adds a fix value in case the view has a scrollbar
+		HasScroller = Import.GetWindowLong(LV.Handle.ToInt32, Import.GWL_STYLE)
+		If (HasScroller And Import.WS_VSCROLL) <> 0 Then
 			RestSpace = RestSpace - 20
 		End If
 
