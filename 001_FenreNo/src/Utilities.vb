@@ -1722,9 +1722,9 @@ DefValue:
 		Dim OldValue As String
 	
 		OldValue = ""
-		' Access mask 3 is KEY_QUERY_VALUE or KEY_SET_VALUE. The key's default value is
-		' overwritten with "#" as a probe and put back when the write succeeded.
-		If RegOpenKeyEx(HKEY_LOCAL_MACHINE, Path, 0, 3, KeyHandle) = 0 Then
+		' The key's default value is overwritten with "#" as a probe and put back when the write
+		' succeeded.
+		If RegOpenKeyEx(HKEY_LOCAL_MACHINE, Path, 0, KEY_QUERY_VALUE Or KEY_SET_VALUE, KeyHandle) = 0 Then
 			RegQueryValue(KeyHandle, "", "", ExtValLen)
 			If ExtValLen > 0 Then
 				OldValue = New String(vbNullChar, ExtValLen)
