@@ -334,7 +334,7 @@ Module Import
     ''' This constant combines the standard read rights with query, enumerate and notify access,
     ''' without SYNCHRONIZE.
     ''' </summary>
-    Public Const KEY_READ = ((STANDARD_RIGHTS_READ Or KEY_QUERY_VALUE Or KEY_ENUMERATE_SUB_KEYS Or KEY_NOTIFY) And (Not SYNCHRONIZE)) 'Sonst klappt's nicht!
+    Public Const KEY_READ = ((STANDARD_RIGHTS_READ Or KEY_QUERY_VALUE Or KEY_ENUMERATE_SUB_KEYS Or KEY_NOTIFY) And (Not SYNCHRONIZE))
     Public Const KEY_WRITE = True 'Sonst klappt's nicht!
     Public Const REG_SZ As Short = 1
     Public Const WM_LBUTTONDOWN = &H201
