@@ -656,13 +656,13 @@ getJobListSelectedItemsCount_ErrorHandler:
 	
     ' Schreibtisch
     Public Sub Menu_GotoCurrentFolder_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles Menu_GotoCurrentFolder.Click
-        Dim aWeekNum, aYear As Integer
+        Dim aYear, aWeekNum As Integer
         Dim aDayNum As Integer
         ' -1 => Formel in GetWeekYear ist so: Tag des Jahres startet bei Null
         aDayNum = System.DateTime.Now.DayOfYear - 1
         On Error Resume Next
-        GetWeekYear(aWeekNum, aYear, 0, 1)
-        Call WeekNumTree_SelectNode(aWeekNum, aYear, aDayNum)
+        GetWeekYear(aYear, aWeekNum, 0, 1)
+        Call WeekNumTree_SelectNode(aYear, aWeekNum, aDayNum)
     End Sub
 	
     Public Sub Menu_GotoOutbox_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles Menu_GotoOutbox.Click
