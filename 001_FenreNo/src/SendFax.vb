@@ -63,7 +63,6 @@ L0:
     End Function
 
     Public Function NewFaxJob(ByRef TiffFileName As String, ByRef Recipients() As CallNumber_Info, ByRef JobDescription As String, ByRef BillingCode As String, ByRef UseBlackList As Boolean, ByRef UsePersonalBlackList As Boolean, Optional ByRef DoQuickFax As Boolean = False) As Boolean
-        Dim ReturnValue As Boolean
         Dim Successful As Boolean = True
 
         Dim I, Failure As Integer
@@ -240,8 +239,7 @@ L0:
         If SendFaxForm.WindowState = FormWindowState.Minimized Then
             SendFaxForm.WindowState = System.Windows.Forms.FormWindowState.Normal
         End If
-        ReturnValue = Successful
-        Return ReturnValue
+        Return Successful
 
     End Function
 
