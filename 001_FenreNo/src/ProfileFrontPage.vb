@@ -94,20 +94,20 @@ Friend Class ProfileFrontPage
     Public Sub WriteValues(Optional ByRef ProfileKey As String = "")
         Dim Index As Integer
         Dim TrayFileName As Boolean
-        Dim Top As Integer
-        Dim Left As Integer
-        Dim Width As Integer
-        Dim Height As Integer
+        Dim LeftBorder As Integer
+        Dim TopBorder As Integer
+        Dim RightBorder As Integer
+        Dim BottomBorder As Integer
         Dim TrayIndex As Short
         Profile.SetUseFrontPage(UseFrontPage.CheckState, ProfileKey)
         Profile.SetFrontPageDir(FrontPageDir.Text, ProfileKey)
         Profile.SetFrontPageFileName(FrontPageFileName.Text, ProfileKey)
         ' Val reads up to the first non-numeric character and yields 0 for empty text.
-        Top = Val(Margin_Renamed(0).Text)
-        Left = Val(Margin_Renamed(1).Text)
-        Width = Val(Margin_Renamed(2).Text)
-        Height = Val(Margin_Renamed(3).Text)
-        Profile.SetFrontPageMargins(Top, Left, Width, Height, ProfileKey)
+        LeftBorder = Val(Margin_Renamed(0).Text)
+        TopBorder = Val(Margin_Renamed(1).Text)
+        RightBorder = Val(Margin_Renamed(2).Text)
+        BottomBorder = Val(Margin_Renamed(3).Text)
+        Profile.SetFrontPageMargins(LeftBorder, TopBorder, RightBorder, BottomBorder, ProfileKey)
         Profile.SetSenderName(SenderName.Text, ProfileKey)
         Profile.SetSenderDepartment(SenderDepartment.Text, ProfileKey)
         Profile.SetSenderCompany(SenderCompany.Text, ProfileKey)
@@ -270,17 +270,17 @@ StepOut:
 	End Sub
 	
 	Private Sub ButtonEdit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonEdit.Click
-		Dim Top As Integer
-		Dim Left As Integer
-        Dim Width As Integer
-        Dim Height As Integer
+		Dim LeftBorder As Integer
+		Dim TopBorder As Integer
+        Dim RightBorder As Integer
+        Dim BottomBorder As Integer
 		' A box that does not parse as an integer, including an empty one, is sent as 10. Preview
 		' uses Val instead, which gives 0.
-		If Not Integer.TryParse (Me._Margin_1.Text, Left) Then Left = 10
-        If Not Integer.TryParse (Me._Margin_3.Text, Height) Then Height = 10
-        If Not Integer.TryParse (Me._Margin_0.Text, Top) Then Top = 10
-        If Not Integer.TryParse (Me._Margin_2.Text, Width) Then Width = 10
-		Form_CoverSheetEditor.CoverSheetEditor(FrontPageDir.Text & "\" & FrontPageFileName.Text, Top, Left, Width, Height, "Norvato")
+		If Not Integer.TryParse (Me._Margin_1.Text, TopBorder) Then TopBorder = 10
+        If Not Integer.TryParse (Me._Margin_3.Text, BottomBorder) Then BottomBorder = 10
+        If Not Integer.TryParse (Me._Margin_0.Text, LeftBorder) Then LeftBorder = 10
+        If Not Integer.TryParse (Me._Margin_2.Text, RightBorder) Then RightBorder = 10
+		Form_CoverSheetEditor.CoverSheetEditor(FrontPageDir.Text & "\" & FrontPageFileName.Text, LeftBorder, TopBorder, RightBorder, BottomBorder, "Norvato")
 	End Sub
 	
     Private Sub Margin_Renamed_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Margin_Renamed.TextChanged
