@@ -66,7 +66,7 @@ L0:
         Dim Successful As Boolean = True
 
         Dim I, Failure As Integer
-        Dim Checked, HelpCtx As String
+        Dim CallNumber, Comment As String
         Dim FavList As String
         Dim StoredFileName As String = ""
 
@@ -152,8 +152,8 @@ L0:
             If Failure Then Successful = False
         End If
 
-        Checked = ""
-        HelpCtx = ""
+        CallNumber = ""
+        Comment = ""
         If Successful Then
 
             'AutoQuality erzwingen
@@ -210,10 +210,10 @@ L0:
                     'Für das Fax-Vorblatt neu füllen
                     I = 0
                     SendFaxForm.FrontPageCtrl.ReceiverFax_ClearList()
-                    ' FileListGet returns False past the last entry. Checked and HelpCtx receive
-                    ' the number and comment of entry I.
-                    Do While SendFaxForm.DistriFromFile.FileListGet(I, Checked, HelpCtx)
-                        SendFaxForm.FrontPageCtrl.ReceiverFax_Add(Checked, HelpCtx)
+                    ' FileListGet returns False past the last entry. CallNumber and Comment
+                    ' receive the number and comment of entry I.
+                    Do While SendFaxForm.DistriFromFile.FileListGet(I, CallNumber, Comment)
+                        SendFaxForm.FrontPageCtrl.ReceiverFax_Add(CallNumber, Comment)
                         I = I + 1
                     Loop
                 End If
