@@ -315,8 +315,7 @@ doNothing:
     End Sub
 
     Sub mPopExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mPopExit.Click
-        Dim bTmp As Integer = GetConnectCheckDuration()
-        If ExitDuringConnectCheck Or bTmp <= 0 Then
+        If ExitDuringConnectCheck Or GetConnectCheckDuration() <= 0 Then
             ' DefaultButton2 makes "No" the default answer, so pressing Enter does not exit.
             If MsgBox(GetLocalized("Xmit.ReallyExit.Msg"), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, GetLocalized("Xmit.ReallyExit.Caption")) = vbYes Then
                 Me.NotifyIcon1.Visible = False
