@@ -783,15 +783,15 @@ ErrHandler:
     ''' </summary>
     ''' <param name="IsNotSubItem">Zurückgegeben wird, ob es sich um den Callnumber(1) oder um Kommentarfelder(0) handelt</param>
     Public Function RecipientList_GetNext(ByRef IsNotSubItem As Int16) As Integer
-        Dim DummyValue, I As Integer
+        Dim cFieldText, I As Integer
         With SendFaxForm.RecipientList
             ' Tag keeps the column index returned last, and each call moves one column on.
             I = Val(.Tag) + 1
-            DummyValue = 0
+            cFieldText = 0
             If .FocusedItem Is Nothing Then
                 If I >= 0 Then
                     If .Columns.Count - 1 >= I Then
-                        DummyValue = StrClone(.Columns(I).Text, -1)
+                        cFieldText = StrClone(.Columns(I).Text, -1)
                     Else
                         If .Items.Count = 0 Then GoTo ExitRoutine
                         I = 0
@@ -803,11 +803,11 @@ ErrHandler:
             End If
             Do While Not .FocusedItem Is Nothing
                 If I = 0 Then
-                    DummyValue = StrClone(.FocusedItem.Text, -1)
+                    cFieldText = StrClone(.FocusedItem.Text, -1)
                     Exit Do
                 Else
                     If .Columns.Count - 1 >= I Then
-                        DummyValue = StrClone(.FocusedItem.SubItems.Item(I).Text, -1)
+                        cFieldText = StrClone(.FocusedItem.SubItems.Item(I).Text, -1)
                         Exit Do
                     Else
                         ' Past the last column, reading moves to column 0 of the next row. After
@@ -833,7 +833,7 @@ ErrHandler:
         End With
 
 ExitRoutine:
-        Return DummyValue
+        Return cFieldText
 
     End Function
 
