@@ -3,13 +3,13 @@
 set -e
 cd "$(dirname "$0")"
 OUT=$(mkdir -p "${OUT:-out}" && cd "${OUT:-out}" && pwd)
-for p in stubs/Outlook/Outlook.vbproj 002_Fax4WinTransmitter/src/Fax4WinTransmitter.vbproj 003_SetSpoolerPrivileges/example/GetVersionExample.vbproj tests/Tests.vbproj; do
+for p in stubs/Outlook/Outlook.vbproj Fax4WinTransmitter/src/Fax4WinTransmitter.vbproj SetSpoolerPrivileges/example/GetVersionExample.vbproj tests/Tests.vbproj; do
     dotnet build "$p" -c Release -o "$OUT" -nologo -v q -clp:ErrorsOnly
 done
 cp stubs/app.config "$OUT/SetSpoolerPrivileges.dll.config"
-cp -r 001_FenreNo/src/Bundles "$OUT/"
-cp "001_FenreNo/src/Cover Page.rtf" "$OUT/" # the default cover page a new profile copies
-cp "001_FenreNo/src/Country Codes.txt" "$OUT/" # the installed country calling codes (section "Country Codes")
+cp -r FenreNo/src/Bundles "$OUT/"
+cp "FenreNo/src/Cover Page.rtf" "$OUT/" # the default cover page a new profile copies
+cp "FenreNo/src/Country Codes.txt" "$OUT/" # the installed country calling codes (section "Country Codes")
 mkdir -p "$OUT/Temp" # the work folder that an installation provides beside the program
 CC="gcc -shared -fPIC -O1"
 $CC -o "$OUT/libNorvatoClient.so" stubs/native/nc_*.c -lpthread -ltiff -lz -ldl -lm -lcurl
