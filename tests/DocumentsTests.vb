@@ -1,5 +1,5 @@
 ''' <summary>
-''' Documents and lists (jobs 31-33, 36, 40, 43): fax TIFFs rendered, merged, converted and checked,
+''' Documents and lists: fax TIFFs rendered, merged, converted and checked,
 ''' cover pages edited, recipient lists saved and loaded, the personal blacklist list, through the
 ''' program's own modules and windows.
 ''' </summary>

@@ -1,5 +1,5 @@
 /* Stand-in for NorvatoClient.dll (the fax client library), shared internals.
- * Every pointer handed to the VB code is a handle in 1..0x7FFFFFFF (native-spec.md §0). */
+ * Every pointer handed to the VB code is a handle in 1..0x7FFFFFFF. */
 #ifndef NC_H
 #define NC_H
 #include <stdint.h>

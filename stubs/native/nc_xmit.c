@@ -210,7 +210,7 @@ int xmitInit(void *exe, void *release, int *terminateAsap)
     return 0;
 }
 
-/* Reload: lists every open outbox job again; states from native-spec §0 */
+/* Reload: lists every open outbox job again, as its state asks (transmit, report or cancel) */
 static int list_job(void *job)
 {
     const char *id = nc_cstr(*(int *)job);

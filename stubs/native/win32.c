@@ -1,6 +1,6 @@
 /* Stand-in for the Win32 system libraries the program declares: kernel32, user32, advapi32,
  * shell32, secur32, winspool.drv and gdi32 (one library, libwin32.so; the dllmap sends each DLL
- * name here). Only the functions the VB code reaches (native-spec.md §12). Files, folders,
+ * name here). Only the functions the VB code reaches. Files, folders,
  * libraries, the INI reader, the registry key functions (on Mono's registry folders), the user
  * name and ShellExecute do the real work on this machine. The windows here are the program's own
  * WinForms windows: bringing one to the front, showing it and asking for the active one act on them
