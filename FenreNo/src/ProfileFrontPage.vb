@@ -29,8 +29,8 @@ Friend Class ProfileFrontPage
 		' Tray slots run from 1 to 5, and only the part after the last backslash is listed. Empty
 		' slots are skipped, so a list index counts only the filled slots.
 		For Index = 1 To 5
-            If Profile.OverlayTrayFileName(Index, "").Length > 0 Then
-                OverlayTrayFileNameText = Profile.OverlayTrayFileName(Index, "").Substring(Profile.OverlayTrayFileName(Index, "").LastIndexOf("\") + 1)
+            If Profile.OverlayTrayFileName(Index, ProfileKey).Length > 0 Then
+                OverlayTrayFileNameText = Profile.OverlayTrayFileName(Index, ProfileKey).Substring(Profile.OverlayTrayFileName(Index, ProfileKey).LastIndexOf("\") + 1)
                 If OverlayTrayFileNameText.Length > 0 Then
                     UseOverlayTrayNumber.Items.Add(OverlayTrayFileNameText)
                 End If
@@ -118,7 +118,7 @@ Friend Class ProfileFrontPage
         ' off and tray 0 are stored, whatever the controls show.
         TrayFileName = True
         For Index = 1 To 5
-            If Profile.OverlayTrayFileName(Index, "").Length > 0 Then
+            If Profile.OverlayTrayFileName(Index, ProfileKey).Length > 0 Then
                 TrayFileName = False
             End If
         Next Index
