@@ -82,30 +82,28 @@ Friend Class ProxyAuthentication
 		End If
        End Sub
        Public Sub GetAsync(ByVal Proxy As String, ByVal Description As String, Optional ByVal NTLM As Boolean = False) ' We don't have to do anything with Description
-           Dim Dy As Short
-           ' Dy is the height of the domain row. For example, Domain.Top 100 and
-           ' StoreAuthorization.Top 124 give 24, so hiding the domain moves the checkbox and
-           ' buttons up by 24 and shrinks the form by 24.
+           ' DomainRowHeight is the height of the domain row, measured while it is shown. For
+           ' example, Domain.Top 100 and StoreAuthorization.Top 124 give 24, so hiding the domain
+           ' moves the checkbox and buttons up by 24 and shrinks the form by 24.
            If PreparedForNTLM Then DomainRowHeight = StoreAuthorization.Top - Domain.Top
-           Dy = DomainRowHeight
            ' PreparedForNTLM records the current layout, so the shift is applied only when the
            ' mode changes. Repeated calls with the same mode leave the layout alone.
            If NTLM And Not PreparedForNTLM Then
                PreparedForNTLM = True
                Domain.Visible = True
                DomainLabel.Visible = True
-               StoreAuthorization.Top = StoreAuthorization.Top + Dy
-               OKButton.Top = OKButton.Top + Dy
+               StoreAuthorization.Top = StoreAuthorization.Top + DomainRowHeight
+               OKButton.Top = OKButton.Top + DomainRowHeight
                CancelButton_Renamed.Top = OKButton.Top
-               Me.Height = Me.Height + Dy
+               Me.Height = Me.Height + DomainRowHeight
            ElseIf Not NTLM And PreparedForNTLM Then
                PreparedForNTLM = False
                Domain.Visible = False
                DomainLabel.Visible = False
-               StoreAuthorization.Top = StoreAuthorization.Top - Dy
-               OKButton.Top = OKButton.Top - Dy
+               StoreAuthorization.Top = StoreAuthorization.Top - DomainRowHeight
+               OKButton.Top = OKButton.Top - DomainRowHeight
                CancelButton_Renamed.Top = OKButton.Top
-               Me.Height = Me.Height - Dy
+               Me.Height = Me.Height - DomainRowHeight
            End If
            ' This only hides the checkbox; nothing here makes it visible again.
            If Val(RegGetSetting("Server Connection", "Hide Checkbox in Proxy Auth", "", 0)) > 0 Then StoreAuthorization.Visible = False
