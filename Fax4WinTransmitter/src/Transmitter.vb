@@ -133,7 +133,7 @@ Friend Partial Class Transmitter
                 Do
                     System.Windows.Forms.Application.DoEvents()
                     Sleep(100)
-                Loop Until (DateAndTime.Timer - t_last + 86400) Mod 86400 >= 0.5
+                Loop Until Utilities.SecondsSince(t_last) >= 0.5
 
                 fax4WinHandle = IPC().Fax4WinHWND
                 If fax4WinHandle <> 0 Then
@@ -144,7 +144,7 @@ Friend Partial Class Transmitter
                     Else
                         ' After 20 seconds from t_start the loop stops waiting, even if the other
                         ' window is still there.
-                        If (DateAndTime.Timer - t_start + 86400) Mod 86400 > 20 Then
+                        If Utilities.SecondsSince(t_start) > 20 Then
                             Call GetWindowTag(fax4WinHandle, IPC().GetXmitTag())
                             fax4WinHandle = 0
                         End If
@@ -198,7 +198,7 @@ Friend Partial Class Transmitter
         t_last = DateAndTime.Timer
         Do
             System.Windows.Forms.Application.DoEvents()
-        Loop Until (DateAndTime.Timer - t_last + 86400) Mod 86400 >= 0.5
+        Loop Until Utilities.SecondsSince(t_last) >= 0.5
 
         Call ThereCanOnlyBeOneTransmitter()
 

@@ -326,7 +326,7 @@ Module Utilities
 		Dim Message As String
 		Message = Localized.GetLocalized("Fax4Win.IPCom.ComWithXmitFailed.Msg", "%1", "%2", "%3")
 		MsgBoxFailedXmitIPC = Message
-		If Not Silent And (VB.Timer - LastMsgBoxFailedXmitIPC + 86400) Mod 86400 > 30 And (VB.Timer - LastStartXmitFailed + 86400) Mod 86400 > 1 Then
+		If Not Silent And SecondsSince(LastMsgBoxFailedXmitIPC) > 30 And SecondsSince(LastStartXmitFailed) > 1 Then
 			MsgBox(Message, vbCritical Or vbOKOnly, Localized.GetLocalized("Fax4Win.IPCom.ComWithXmitFailed.Caption", "%1", "%2", "%3"))
 			LastMsgBoxFailedXmitIPC = VB.Timer
 		End If
@@ -365,7 +365,7 @@ Module Utilities
 							Application.DoEvents()
 							Sleep(100)
 							XmitHWND = LastTransmitterHWND()
-						Loop Until XmitHWND <> 0 Or (VB.Timer - Timeout + 86400) Mod 86400 > 5
+						Loop Until XmitHWND <> 0 Or SecondsSince(Timeout) > 5
 						If XmitHWND = 0 Then
 							Return 1
 						End If
@@ -375,7 +375,7 @@ Module Utilities
 					' The missing-executable box appears at most once per 5 seconds.
 					' LastStartXmitFailed is set on every failure and throttles
 					' MsgBoxFailedXmitIPC.
-					If (VB.Timer - LastMsgBoxStartXmitFailed + 86400) Mod 86400 > 5 Then
+					If SecondsSince(LastMsgBoxStartXmitFailed) > 5 Then
 						MsgBox( _
 							Localized.GetLocalized( _
 								"Fax4Win.XmitExeNotFound.Msg",  _
@@ -842,6 +842,14 @@ LView_ClearColumnHeaderIcons_Err:
 		Else
 			lMax = value2
 		End If
+	End Function
+
+	''' <summary>
+	''' Seconds on the seconds-since-midnight Timer since Start, also across midnight: a Start of
+	''' 86399 read at 2 gives 3.
+	''' </summary>
+	Public Function SecondsSince(ByVal Start As Double) As Double
+		Return (VB.Timer - Start + 86400) Mod 86400
 	End Function
 
 	Public Function Min(ByVal value1 As Short, ByVal value2 As Short) As Short

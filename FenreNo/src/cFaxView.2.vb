@@ -174,7 +174,7 @@ Partial Friend Class cFaxView
                 Do
                     System.Windows.Forms.Application.DoEvents()
                     Sleep(100)
-                Loop Until (Microsoft.VisualBasic.DateAndTime.Timer - ITickCount + 86400) Mod 86400 >= 0.5 '.. 500ms
+                Loop Until Utilities.SecondsSince(ITickCount) >= 0.5 '.. 500ms
                 AppLI = WMCom.IPC.Fax4WinHWND
                 If AppLI <> 0 Then
                     If WMCom.GetWindowTag(AppLI, WMCom.IPC().GetEndAsapTag) Then
@@ -393,7 +393,7 @@ Partial Friend Class cFaxView
                     Do
                         System.Windows.Forms.Application.DoEvents()
                         Threading.Thread.Sleep(250)
-                    Loop Until (Microsoft.VisualBasic.DateAndTime.Timer - ITickCount + 86400) Mod 86400 >= 10 Or WMCom.IPC().GetOtherEndIsAskingUser()
+                    Loop Until Utilities.SecondsSince(ITickCount) >= 10 Or WMCom.IPC().GetOtherEndIsAskingUser()
 
                     If Not WMCom.IPC().GetOtherEndIsAskingUser Then
                         SendFaxFormAppendNeedClose = True
@@ -401,7 +401,7 @@ Partial Friend Class cFaxView
                         Do
                             System.Windows.Forms.Application.DoEvents()
                             Threading.Thread.Sleep(250)
-                        Loop Until (Microsoft.VisualBasic.DateAndTime.Timer - WMCom.IPC().GetOtherEndStillAskingUser + 86400) Mod 86400 >= 10 Or Not WMCom.IPC().GetOtherEndIsAskingUser
+                        Loop Until Utilities.SecondsSince(WMCom.IPC().GetOtherEndStillAskingUser) >= 10 Or Not WMCom.IPC().GetOtherEndIsAskingUser
                         SendFaxFormAppendNeedClose = Not WMCom.IPC().GetOtherEndDidAppend
                     End If
 
