@@ -30,6 +30,26 @@ Friend Class cOptions
         Image_Rechte.Visible = Not CanWriteToAutoRun
     End Sub
 
+    ''' <summary>
+    ''' The auto reload interval and its labels are usable only while AutoReload is checked, and
+    ''' the auto-run controls only then and with the Run key writable.
+    ''' </summary>
+    Private Sub SetAutoReloadEnDisabled()
+        Dim SetColor As Integer
+        If AutoReload.CheckState = 1 Then
+            ' OLE system colours: &H80000012 is button text, &H80000011 is grey text.
+            SetColor = &H80000012
+        Else
+            SetColor = &H80000011
+        End If
+
+        Label12.ForeColor = System.Drawing.ColorTranslator.FromOle(SetColor)
+        Label7.ForeColor = System.Drawing.ColorTranslator.FromOle(SetColor)
+
+        UpDown2.Enabled = (AutoReload.CheckState = 1)
+        SetAutoRunEnDisabled(AutoReload.CheckState = 1 And DoCanWriteToAutoRun)
+    End Sub
+
     ' initialize
     Private Sub Form_Initialize_Renamed()
         DoCanWriteToHKLM = CanWriteToHKLM("Software\Norvato")
@@ -39,12 +59,7 @@ Friend Class cOptions
         ServerConfLoading = False
         ' AutoReload_CheckStateChanged returns early while IsInitializing is still true, so the
         ' auto-run and interval controls are set here directly.
-        SetAutoRunEnDisabled(AutoReload.CheckState = 1 And DoCanWriteToAutoRun)
-        Dim SetColor As Integer = &H80000011
-        If AutoReload.CheckState = 1 Then SetColor = &H80000012
-        Label12.ForeColor = System.Drawing.ColorTranslator.FromOle(SetColor)
-        Label7.ForeColor = System.Drawing.ColorTranslator.FromOle(SetColor)
-        UpDown2.Enabled = (AutoReload.CheckState = 1)
+        SetAutoReloadEnDisabled()
     End Sub
 
     'move form into display midlle
@@ -499,25 +514,8 @@ ERR_fillLangCombo:
         ServerConfChanged()
     End Sub
     Private Sub AutoReload_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AutoReload.CheckStateChanged
-        Dim DoClear As Boolean
-        Dim SetColor As Integer
         If IsInitializing Then Exit Sub
-        If AutoReload.CheckState = 1 Then
-            DoClear = False
-            ' OLE system colours: &H80000012 is button text, &H80000011 is grey text.
-            SetColor = &H80000012
-        Else
-            DoClear = True
-            SetColor = &H80000011
-        End If
-
-        Label12.ForeColor = System.Drawing.ColorTranslator.FromOle(SetColor)
-        Label7.ForeColor = System.Drawing.ColorTranslator.FromOle(SetColor)
-
-        UpDown2.Enabled = Not DoClear
-
-
-        SetAutoRunEnDisabled(AutoReload.CheckState = 1 And DoCanWriteToAutoRun)
+        SetAutoReloadEnDisabled()
 
         ServerConfChanged()
     End Sub
