@@ -5,6 +5,8 @@ Friend Class SendWithFrontPage
 	Dim LastFrontPageDir As String
 	Dim LastFrontPageDirCheckedTime As Integer
 	Private IsInitializing As Boolean
+	' The tray number of each entry in UseOverlayTrayNumber, as FillOverlayComboBox lists them.
+	Private OverlayTrays As New List(Of Integer)
 
 	Private Sub UserControl_Initialize()
 	End Sub
@@ -522,6 +524,7 @@ OverlayFileName_Enter_Error:
 		' Assigning the profile value raises CheckStateChanged when the state differs.
 		UseOverlay.CheckState = Profile.UseOverlay
 		UseOverlayTrayNumber.Items.Clear()
+		OverlayTrays.Clear()
 		' Trays run 1 to 5. A tray with no file, or whose path ends in a backslash, adds no item,
 		' and every later tray moves up one index.
 		For i = 1 To 5
@@ -531,6 +534,7 @@ OverlayFileName_Enter_Error:
 				FileTitle = Profile.OverlayTrayFileName(i).Substring(Profile.OverlayTrayFileName(i).LastIndexOf("\") + 1)
 				If FileTitle.Length > 0 Then
 					UseOverlayTrayNumber.Items.Add(FileTitle)
+					OverlayTrays.Add(i)
 				End If
 			End If
 		Next 
@@ -664,7 +668,7 @@ OverlayFileName_Enter_Error:
 				' Margins must hold at least four ";"-separated values or indexing throws, and Val
 				' turns a non-numeric value into 0. The same applies to the call below.
 				Result = FrontPage.GenerateTiff(Replacements, FrontPageFileName, OverlayTiffName, Val(Margins(0)), Val(Margins(1)), Val(Margins(2)), Val(Margins(3)), UseHighRes, "Norvato", Silent)
-				' The tray number is looked up from the list index, skipping trays without a file.
+				' The tray number is the one the list entry was filled from.
 				res = Profile.OverlayTrayFileName(OverlayTrayForIndex(UseOverlayTrayNumber.SelectedIndex))
 
 				Import.TiffOverlay(OverlayTiffName, res, TiffFileName)
@@ -681,21 +685,7 @@ OverlayFileName_Enter_Error:
 	End Function
 
 	Private Function OverlayTrayForIndex(ByVal Index As Integer) As Integer
-		Dim i As Integer
-		Dim Count As Integer
-		Dim TrayFile As String
-		Count = 0
-		For i = 1 To 5
-			TrayFile = Profile.OverlayTrayFileName(i)
-			If TrayFile.Length > 0 Then
-				If TrayFile.Substring(TrayFile.LastIndexOf("\") + 1).Length > 0 Then
-					If Count = Index Then
-						Return i
-					End If
-					Count = Count + 1
-				End If
-			End If
-		Next
+		If Index >= 0 And Index < OverlayTrays.Count Then Return OverlayTrays(Index)
 		Return Index + 1
 	End Function
 
