@@ -395,20 +395,12 @@ Public Class Form_CoverSheetEditor
             End If
 
             Dim picwgoal, pichgoal As Integer
-            Try
-                picwgoal = GetRTFKeywordIntegerValue(rtf, RTF_Keyword_PICWGOAL, idx)
-                If picwgoal = 0 Then picwgoal = CInt(picw * RTF_PicDimensionToGoal)
-            Catch ex As Exception
-                'calculate
-                picwgoal = CInt(picw * RTF_PicDimensionToGoal)
-            End Try
-            Try
-                pichgoal = GetRTFKeywordIntegerValue(rtf, RTF_Keyword_PICHGOAL, idx)
-                If pichgoal = 0 Then pichgoal = CInt(pich * RTF_PicDimensionToGoal)
-            Catch ex As Exception
-                'calculate
-                pichgoal = CInt(pich * RTF_PicDimensionToGoal)
-            End Try
+            picwgoal = GetRTFKeywordIntegerValue(rtf, RTF_Keyword_PICWGOAL, idx)
+            'calculate
+            If picwgoal = 0 Then picwgoal = CInt(picw * RTF_PicDimensionToGoal)
+            pichgoal = GetRTFKeywordIntegerValue(rtf, RTF_Keyword_PICHGOAL, idx)
+            'calculate
+            If pichgoal = 0 Then pichgoal = CInt(pich * RTF_PicDimensionToGoal)
 
             'RTF_PicScaleMax is utmost 32767; thus, pictures can be scaled down to minimally 2%
             Dim picscalexCurrent As Integer = CInt(Fix((100 / ((picw * RTF_PicDimensionToGoal) / picwgoal)) + 0.5))
