@@ -7,6 +7,9 @@
 
 static SQLHENV envs[64];
 
+/* the unixODBC handle behind the VB side's handle; 0 if it is none */
+static SQLHENV env_of(int env) { return env >= 1 && env <= 64 ? envs[env - 1] : 0; }
+
 short odbc32_SQLAllocEnv(int *env)
 {
     SQLHENV h;
@@ -20,17 +23,17 @@ short odbc32_SQLAllocEnv(int *env)
 
 short odbc32_SQLFreeEnv(int env)
 {
-    SQLRETURN r;
-    if (env < 1 || env > 64 || !envs[env - 1]) return SQL_INVALID_HANDLE;
-    r = SQLFreeEnv(envs[env - 1]);
+    SQLHENV h = env_of(env);
+    if (!h) return SQL_INVALID_HANDLE;
     envs[env - 1] = 0;
-    return r;
+    return SQLFreeEnv(h);
 }
 
 /* Lists the DSNs one by one (dir = SQL_FETCH_NEXT / SQL_FETCH_FIRST); SQL_NO_DATA after the last. */
 short odbc32_SQLDataSources(int env, short dir, char *dsn, short dsnmax, short *dsnlen, char *desc,
                             short descmax, short *desclen)
 {
-    if (env < 1 || env > 64 || !envs[env - 1]) return SQL_INVALID_HANDLE;
-    return SQLDataSources(envs[env - 1], dir, (SQLCHAR *)dsn, dsnmax, dsnlen, (SQLCHAR *)desc, descmax, desclen);
+    SQLHENV h = env_of(env);
+    if (!h) return SQL_INVALID_HANDLE;
+    return SQLDataSources(h, dir, (SQLCHAR *)dsn, dsnmax, dsnlen, (SQLCHAR *)desc, descmax, desclen);
 }
