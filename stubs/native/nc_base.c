@@ -96,14 +96,13 @@ int ifstreamNew(const char *file)
     return nc_handle(s);
 }
 
-static char *readline_(int h, int32_t *n, char delim, ifs_t **sp)
+static char *readline_(int h, int32_t *n, char delim)
 {
     ifs_t *s = nc_ptr(h);
     char *line = 0;
     size_t cap = 0;
     ssize_t l = -1;
     if (s) l = getdelim(&line, &cap, (unsigned char)delim, s->f);
-    *sp = s;
     if (n) *n = 0;
     if (l <= 0) { free(line); return 0; }
     if (n) *n = (int32_t)l;
@@ -113,8 +112,7 @@ static char *readline_(int h, int32_t *n, char delim, ifs_t **sp)
 /* the next line without delimiter and CR; n = its bytes; 0 at the end */
 int ifstreamGetDelimitedText(int h, int32_t *n, char delim)
 {
-    ifs_t *s;
-    char *line = readline_(h, n, delim, &s);
+    char *line = readline_(h, n, delim);
     size_t l;
     if (!line) return 0;
     l = strlen(line);
@@ -127,8 +125,7 @@ int ifstreamGetDelimitedText(int h, int32_t *n, char delim)
 /* the next line with its delimiter; n = its bytes; 0 at the end */
 int ifstreamGetDelimitedBinary(int h, int32_t *n, char delim)
 {
-    ifs_t *s;
-    char *line = readline_(h, n, delim, &s);
+    char *line = readline_(h, n, delim);
     return line ? nc_handle(line) : 0;
 }
 
