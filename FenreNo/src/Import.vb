@@ -261,7 +261,11 @@ Module Import
     ''' </summary>
     Public Declare Function GetWindowText Lib "user32" Alias "GetWindowTextA" (ByVal hwnd As Integer, ByVal lpString As String, ByVal cch As Integer) As Integer
     Public Declare Function ShowWindow Lib "user32" (ByVal hwnd As Integer, ByVal nCmdShow As Integer) As Integer
-    Public Declare Function cGetCWD Lib "msvcrt" Alias "_getcwd" (ByVal Directory As String, ByVal DirLen As Integer) As Integer
+    ' _getcwd is cdecl, which a Declare (always stdcall) cannot call; the buffer is marshalled
+    ' as a Declare's ByVal String is.
+    <Runtime.InteropServices.DllImport("msvcrt", EntryPoint:="_getcwd", CallingConvention:=Runtime.InteropServices.CallingConvention.Cdecl, CharSet:=Runtime.InteropServices.CharSet.Ansi)> _
+    Public Function cGetCWD(<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByRef Directory As String, ByVal DirLen As Integer) As Integer
+    End Function
     Public Declare Function KCreateThread Lib "kernel32" Alias "CreateThread" (ByRef lpThreadAttributes As SECURITY_ATTRIBUTES, ByVal dwStackSize As Integer, ByVal lpStartAddress As Integer, ByRef lpParameter As Integer, ByVal dwCreationFlags As Integer, ByRef lpThreadId As Integer) As Integer
     Public Declare Function cGetShortPathName Lib "kernel32" Alias "GetShortPathNameA" (ByVal lpszLongPath As String, ByVal lpszShortPath As String, cchBuffer As Integer) As Integer
     Public Declare Function cGetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
