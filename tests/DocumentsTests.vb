@@ -120,6 +120,9 @@ Public Class DocumentsTests
         T.Start()
         Try
             Assert.Equal(DialogResult.OK, Form_CoverSheetEditor.CoverSheetEditor(Rtf, 10, 10, 10, 10, "Norvato"))
+            ' Opened without a file (a blank page), OK closes it all the same.
+            T.Start()
+            Assert.Equal(DialogResult.OK, Form_CoverSheetEditor.CoverSheetEditor("", 10, 10, 10, 10, "Norvato"))
         Finally
             T.Dispose()
         End Try

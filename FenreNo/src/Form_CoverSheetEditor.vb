@@ -449,7 +449,10 @@ Public Class Form_CoverSheetEditor
     End Sub
 
     Private Sub Button_Apply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Apply.Click
-        Me.RichTextBox_CoverSheet.SaveFile(_RtfFile)
+        ' As at loading, a Nothing or empty path has no file behind it.
+        If Not String.IsNullOrEmpty(_RtfFile) Then
+            Me.RichTextBox_CoverSheet.SaveFile(_RtfFile)
+        End If
     End Sub
 
     Private Sub Button_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_OK.Click
