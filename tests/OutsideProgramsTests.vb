@@ -138,13 +138,14 @@ Public Class OutsideProgramsTests
         Dim Server As New System.Net.HttpListener
         Server.Prefixes.Add("http://*:" & Port & "/")
         Server.Start()
-        Dim Requests As New List(Of String)
+        Dim Requests As New List(Of String), Failing As Boolean
         Serve(Sub()
                   Dim Context = Server.GetContext()
                   SyncLock Requests
                       Requests.Add(Context.Request.HttpMethod & " " & Context.Request.RawUrl)
                   End SyncLock
                   Dim Body = Text.Encoding.ASCII.GetBytes(Ini)
+                  If Failing And Context.Request.HttpMethod = "GET" Then Context.Response.StatusCode = 500
                   Context.Response.ContentLength64 = Body.Length
                   If Context.Request.HttpMethod = "GET" Then Context.Response.OutputStream.Write(Body, 0, Body.Length)
                   Context.Response.Close()
@@ -169,6 +170,26 @@ Public Class OutsideProgramsTests
             Assert.Equal(Answer, Check.Label_Info.Text)
             Assert.Equal(Newer, Check.ButtonDownloadInstall.Visible)
             Assert.Equal(Not Newer, Check.Button_Cancel.Text = "OK")
+            If Newer Then Return
+            ' A check whose download fails shows the error, and the file from before is not read.
+            Failing = True
+            Dim Shown As Integer
+            Using Again As New UpdateForm, Closer As New Timer With {.Interval = 100}
+                AddHandler Closer.Tick, Sub()
+                                            For Each Box As Form In Application.OpenForms
+                                                If Box.GetType().Name = "MessageBoxForm" Then Shown += 1 : Box.Close() : Exit For
+                                            Next
+                                        End Sub
+                Closer.Start()
+                Again.Show()
+                Until = Now.AddSeconds(20)
+                Do While Shown = 0 And Now < Until
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(20)
+                Loop
+                Assert.Equal(1, Shown)
+                Assert.NotEqual(Answer, Again.Label_Info.Text)
+            End Using
         Finally
             Check.Dispose()
             Server.Close()

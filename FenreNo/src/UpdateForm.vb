@@ -108,6 +108,13 @@ Public Class UpdateForm
 
     Private Sub WebClient_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles WebClient.DownloadFileCompleted
 
+        ' A cancelled or failed download leaves nothing to read or run.
+        If e.Cancelled Then Exit Sub
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(downloadUri.AbsoluteUri & ": " & e.Error.Message, Localized.GetLocalized("Fax4Win.MessageBox.Title.Error", "%1", "%2", "%3") & ": " & e.Error.Source, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+
         If downloadFile.Equals(versionFile) Then
             ' parse file
             Dim tmpResult As Int32
@@ -141,7 +148,7 @@ Public Class UpdateForm
             Dim tmpFileInfo As System.IO.FileInfo
 
             tmpFileInfo = New System.IO.FileInfo(tempPath & downloadFile)
-            If tmpFileInfo.Exists And tmpFileInfo.Length > 0 Then
+            If tmpFileInfo.Exists AndAlso tmpFileInfo.Length > 0 Then
                 mod_Tools.runAsAdmin(tmpFileInfo.FullName, False, Nothing)
             End If
 
