@@ -160,6 +160,7 @@ Public Class ProfilesTests
                                 O.cmdApply_Click(O.cmdApply, EventArgs.Empty)
                             End Sub)
             Assert.Equal("en_GB", Localized.getStoredLangCode())
+            Assert.Equal("en_GB", Fax4Win.Profiles().TabProfileBasics.getStoredLangCode())
             Assert.Equal("proxy.local:8080", Utilities.RegGetSetting("Server Connection", "Proxy:Port"))
             Assert.Equal("2", Utilities.RegGetSetting("Server Connection", "Use Proxy"))
             O.Dispose()
@@ -172,6 +173,7 @@ Public Class ProfilesTests
             ' A code the program does not know reads back as none.
             Utilities.RegSaveSetting("Options", "Locale", "xx_XX", HKCU)
             Assert.Equal("", Localized.getStoredLangCode())
+            Assert.Equal(Localized.getDefaultLangCode(), Fax4Win.Profiles().TabProfileBasics.getStoredLangCode())
         Finally
             O.Dispose()
             Utilities.RegSaveSetting("Options", "Locale", "", HKCU)

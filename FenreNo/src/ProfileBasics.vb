@@ -74,7 +74,7 @@ Friend Class ProfileBasics
 	End Sub
 	
     Public Function getStoredLangCode(Optional ByRef ProfileKey As String = "") As String
-        getStoredLangCode = Me.getStoredLangCode("")
+        getStoredLangCode = Localized.getStoredLangCode()
         If getStoredLangCode = "" Then
             getStoredLangCode = Localized.getDefaultLangCode()
         End If
