@@ -145,6 +145,27 @@ Public Class DocumentsTests
         F.Menu_PopUp_Resolution_Change2Low_Click(F._Menu_PopUp_Resolution_Change2Low_0, EventArgs.Empty)
         Assert.Equal(Original, F.TiffFileName(0).Text)
         Assert.Equal(Fax4WinBasics.ResolutionHighString, F.Resolution.Text)
+        ' Another program asks for the same by message, which the hidden IPC window's timer handles.
+        If WMCom.myIPC IsNot Nothing AndAlso WMCom.myIPC.IsDisposed Then WMCom.myIPC = Nothing
+        Dim IPC = WMCom.IPC()
+        IPC.Show()
+        IPC.Hide()
+        Try
+            For Each Level In {"LO", "HI"}
+                Dim Wanted As String = If(Level = "HI", Fax4WinBasics.ResolutionHighString, Fax4WinBasics.ResolutionLowString)
+                WMCom.SendMessage("FaxView.Resolution=" & Level, IPC.Handle.ToInt32)
+                Dim Until = Now.AddSeconds(5)
+                Do Until F.Resolution.Text = Wanted Or Now > Until
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(50)
+                Loop
+                Assert.Equal(Wanted, F.Resolution.Text)
+            Next
+        Finally
+            WMCom.Destruct()
+            IPC.Dispose()
+            WMCom.myIPC = Nothing
+        End Try
         F.TiffFileName(0).Text = ""
         F.TiffFileName(1).Text = ""
         F.Hide()

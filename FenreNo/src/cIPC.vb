@@ -471,9 +471,9 @@ VisibleTagFehler:
                 If SendFaxFormLoaded Then
                     If SendFaxForm().Visible Then
                         If Mid(tempMessage, 20, 2) = "HI" Then
-                            SendFaxForm().Menu_PopUp_Resolution_Change2Low_Click(Nothing, New System.EventArgs())
+                            SendFaxForm().Menu_PopUp_Resolution_Change2Low_Click(SendFaxForm()._Menu_PopUp_Resolution_Change2Low_0, New System.EventArgs())
                         Else
-                            SendFaxForm().Menu_PopUp_Resolution_Change2Low_Click(Nothing, New System.EventArgs())
+                            SendFaxForm().Menu_PopUp_Resolution_Change2Low_Click(SendFaxForm()._Menu_PopUp_Resolution_Change2Low_1, New System.EventArgs())
                         End If
                     End If
                 End If
