@@ -234,6 +234,17 @@ Public Class DocumentsTests
         Assert.Equal("0897654321" & vbTab & Localized.GetLocalized("Fax4Win.BlackList.ClickHereToAdd") & vbTab & Today, Lines(3))
         Page.BlackList.DropAllRows()
         Assert.Equal(2, Page.BlackList.AddRowsFromFile(Saved, False))
+        ' A date cell cut short by an edit fails the save, which still lets go of the file.
+        Dim OpenFiles = Function() IO.Directory.GetFiles("/proc/self/fd").Length
+        Dim Before As Integer = OpenFiles()
+        Page.BlackList.AddRow("0711123456", "Short", "1.2.24")
+        Assert.Equal(-1, Page.BlackList.SaveListToFile(Saved))
+        Assert.Equal(Before, OpenFiles())
+        ' A line whose date does not read is a bad line: it is reported, and no row is added.
+        Page.BlackList.DropAllRows()
+        IO.File.WriteAllText(Source, "030 1234567,Acme,01.02.2024" & vbCrLf & "089 7654321,Bob,1.2.24" & vbCrLf)
+        Assert.Equal(1, Answered(Sub() Assert.Equal(-1, Page.BlackList.AddRowsFromFile(Source, False))))
+        Assert.Equal(0, Page.BlackList.LVCallNumberList.Items.Count)
         Page.Dispose()
     End Sub
 End Class

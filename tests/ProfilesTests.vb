@@ -213,6 +213,19 @@ Public Class ProfilesTests
             Assert.Single(Answering("OK", Sub() Answering("Search", Sub() Page.SearchRow.PerformClick())))
             Assert.False(FenreNo.My.MyProject.Forms.SearchForm.Visible)
             Assert.True(P.Enabled)
+            ' A comment changed in its cell and given up with Escape stays as it was.
+            Dim Editor As TextBox = Page.BlackList.LabelEdit
+            Dim T As New Timer With {.Interval = 300}
+            AddHandler T.Tick, Sub()
+                                   If Not Editor.Visible Then Return
+                                   T.Stop()
+                                   Editor.Text = "Changed"
+                                   Type(Editor, ChrW(27))
+                               End Sub
+            T.Start()
+            Assert.False(Page.BlackList.EditRow(0, 1))
+            T.Dispose()
+            Assert.Equal("Acme", Page.BlackList.LVCallNumberList.Items(0).SubItems(1).Text)
         Finally
             Page.BlackList.DropAllRows()
             P.Hide()

@@ -174,14 +174,14 @@ Friend Class CallNumberList
                         Caption = Localized.GetLocalized("Fax4Win.BlackList.FaxNumberInvalidFormat.Caption", "%1", "%2", "%3")
                         MsgBox(Msg, MsgBoxStyle.Exclamation, Caption)
                     End If
-                Else
+                ElseIf Not EditAborted Then
                     ' valid text
                     EditListItem.Text = newText
                     EditSucceeded = True
                 End If
             Else
                 ' Other columns count as edited only when the text actually changed.
-                If Not (LabelEdit.Text = EditListItem.SubItems(EditColumn).Text) Then
+                If Not (EditAborted Or LabelEdit.Text = EditListItem.SubItems(EditColumn).Text) Then
                     EditListItem.SubItems(EditColumn).Text = LabelEdit.Text
                     EditSucceeded = True
                 End If
@@ -608,7 +608,8 @@ NextMatch_Exit:
     ''' <summary>
     ''' Appends rows from a comma- or tab-separated file. It returns the number of rows added, or 0
     ''' when LoadOnlyIfNeeded finds the file unchanged. It returns -1 for an empty or unreadable
-    ''' file or when any line holds an invalid number, and in that last case no row is added.
+    ''' file or when any line holds an invalid number or date, and in that last case no row is
+    ''' added.
     ''' </summary>
     Public Function AddRowsFromFile(ByRef FileName As String, ByRef LoadOnlyIfNeeded As Boolean) As Integer
         Dim RC As Integer
@@ -763,7 +764,10 @@ NextMatch_Exit:
             If Not IsColumnHeading Then
                 ImportCallnumbers(ImportIndex).CallNumber = Utilities.Beautify(ImportCallnumbers(ImportIndex).CallNumber, _
                                                                      IgnoreAreaCode, FailOnAlpha, True)
-                If Len(ImportCallnumbers(ImportIndex).CallNumber) = 0 Then
+                ' The date must read as dd?MM?yyyy by the fixed positions used below, or the line
+                ' is a bad one as well.
+                DateStr = Trim(ImportCallnumbers(ImportIndex).Date_Renamed)
+                If Len(ImportCallnumbers(ImportIndex).CallNumber) = 0 Or Not Date.TryParseExact(Mid(DateStr, 1, 2) & "." & Mid(DateStr, 4, 2) & "." & Mid(DateStr, 7, 4), "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, ParsedDate) Then
                     ' collect the errors; give at least ErrorLimit in an error message
                     ErrorCount = ErrorCount + 1
                     AllErrors = AllErrors & VB.Left(Localized.GetLocalized("Fax4Win.BlackList.ParsingFileFailed.BadLinePrefix", VB6.Format(LineCount, "0"), "%2", "%3") & "       ", 15)
@@ -839,8 +843,8 @@ ReadNextLine:
                 '
                 DateStr = Trim(ImportCallnumbers(SplitIndex).Date_Renamed)
                 ' The date is read by fixed positions as dd?MM?yyyy whatever the profile format,
-                ' which matches the dd.MM.yyyy layout SaveListToFile writes. A field shorter than
-                ' 10 characters raises and ends the import through the error handler.
+                ' which matches the dd.MM.yyyy layout SaveListToFile writes. Each line's date was
+                ' checked to read so when the line was read.
                 IndexYear = "0"
                 IndexMonth = "0"
                 IndexDay = "0"
@@ -1259,6 +1263,8 @@ DropRow_Exit:
         Exit Function
         '
 SaveListToFile_Exit:
+        ' An error while writing leaves the file open, so it is closed here.
+        If RC = -1 And FileHandle > 0 Then Import.CloseHandle(FileHandle)
         If RC = 0 Then
             If Import.GetLastError() Then
                 SaveListToFile = Import.GetLastError()
