@@ -182,6 +182,10 @@ Public Class DocumentsTests
             F.AddManual.PerformClick()
         Next
         Assert.Equal(2, F.RecipientList.Items.Count)
+        ' A number edited in the list into one that is not valid is refused, and the edit cancelled.
+        Dim Edit As New LabelEditEventArgs(0, "12")
+        Assert.Equal(1, Answered(Sub() GetType(ListView).GetMethod("OnAfterLabelEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F.RecipientList, {Edit})))
+        Assert.True(Edit.CancelEdit)
         ' Ctrl+C in the number box with nothing selected copies nothing.
         F.CallNumber.SelectionLength = 0
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F.CallNumber, {New KeyEventArgs(Keys.Control Or Keys.C)})

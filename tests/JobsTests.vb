@@ -219,21 +219,29 @@ Public Class JobsTests
     <Fact>
     Public Sub CommandLineMakesQuietDraftAndReportsUnknownOption()
         Dim Tif As String = NewTif(NewArchive())
-        Dim Line As String = """" & Tif & """ RECIPIENT=""0891234567, Carol"" JOBCOMMENT=""Quiet one"" ONHOLD QUIET /BOGUS"
+        Dim Line As String = """" & Tif & """ RECIPIENT=""0891234567, Carol"" JOBCOMMENT=""Quiet one"" SUPERJOBID=4711 ONHOLD QUIET /BOGUS"
         Assert.False(SendFax.SendFaxForm_NewJob(Line))
         Assert.False(SendFaxForm.Visible)
         Assert.Equal(1, Boxes.Count)
         Assert.Contains("BOGUS", Boxes(0))
         Dim Row As ListViewItem = Show(DraftsBoxKey).Items(0)
         Assert.Equal({"Quiet one", "0/1", "0891234567"}, {Row.SubItems("comment").Text, Row.SubItems("success").Text, Row.SubItems("FaxNumber").Text})
+        ' The recipients are linked to the parent job.
+        Report.Report_ShowJob(Row.Name)
+        Assert.Equal("4711", ReportForm().extJobId)
+        ReportForm().Close()
         Assert.False(IO.File.Exists(Tif))
     End Sub
 
     <Fact>
     Public Sub LicenceRefusalKeepsSendFromGoingOut()
         Dim Dir As String = NewArchive()
-        Assert.True(SendFax.SendFaxForm_NewJob("""" & NewTif(Dir) & """ RECIPIENT=0891234567"))
+        ' An image from the temp folder stays for the retry.
+        Dim Tif As String = NewTif(IO.Path.GetTempPath())
+        Assert.True(SendFax.SendFaxForm_NewJob("""" & Tif & """ RECIPIENT=0891234567"))
         Assert.Equal(Localized.GetLocalized("Fax4Win.SendFax.SendJobFailed.Msg.LicenseMissing.SaveAsDraft", "%1", "%2", "%3"), SendFaxForm.Send_Job(True))
+        Assert.True(IO.File.Exists(Tif))
+        IO.File.Delete(Tif)
         Assert.Equal(0, Show(OutBoxKey).Items.Count + Show(DraftsBoxKey).Items.Count)
         ' A quiet job is kept as a draft instead.
         SendFax.QuietProcessing = True

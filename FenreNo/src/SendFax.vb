@@ -425,6 +425,7 @@ L0:
                     .CallNumberComment.Text = ""
                     .setBillingCodeText(DefaultBillingCode())
                     .JobComment.Text = ""
+                    .SuperJobId.Text = ""
                     .Express.CheckState = CheckState.Unchecked
 
                     .RecipientList.Items.Clear()

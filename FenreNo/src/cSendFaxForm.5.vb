@@ -261,7 +261,7 @@ Partial Friend Class cSendFaxForm
         JobId.Text = ""
 
         If Len(SuperJobId.Text) > 0 Then
-            Helper2 = vbTab & JobId.Text & vbTab
+            Helper2 = vbTab & SuperJobId.Text & vbTab
         Else
             Helper2 = vbTab
         End If
@@ -392,9 +392,10 @@ Ende:
         End If
 
         Try
-            ' Any image path that contains the temp folder is deleted, even after a failed send.
-            ' Delete errors are ignored so cleanup never changes the result.
-            If TiffFileName(0).Text.IndexOf(System.IO.Path.GetTempPath(), 0, TiffFileName(0).Text.Length, System.StringComparison.OrdinalIgnoreCase) > -1 Then
+            ' Once sent, an image path that contains the temp folder is deleted; after a failed
+            ' send it stays for the retry. Delete errors are ignored so cleanup never changes the
+            ' result.
+            If Len(DidItFail) = 0 AndAlso TiffFileName(0).Text.IndexOf(System.IO.Path.GetTempPath(), 0, TiffFileName(0).Text.Length, System.StringComparison.OrdinalIgnoreCase) > -1 Then
                 System.IO.File.Delete(TiffFileName(0).Text)
             End If
         Catch ex As Exception
@@ -668,6 +669,7 @@ Ende:
             NeuAnrufliste = Beautify(NewText, False, False, False)
             If Len(NeuAnrufliste) = 0 Then
                 MsgBox(Localized.GetLocalized("Fax4Win.SendFax.FaxNumberInvalid.Msg_Format", "%1", "%2", "%3"), MsgBoxStyle.MsgBoxSetForeground + MsgBoxStyle.Information, Localized.GetLocalized("Fax4Win.SendFax.FaxNumberInvalid.Caption_Edit", "%1", "%2", "%3"))
+                eventArgs.CancelEdit = True
             Else
                 NewText = NeuAnrufliste
                 RecipientList.FocusedItem.Name = "K" & NewText

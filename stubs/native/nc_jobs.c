@@ -276,6 +276,11 @@ int fax4winCreateJob(JobParameter *p, jobcb cb, weekcb wcb, errcb e)
             if (!*l) continue;
             c = l + strcspn(l, "\t");
             if (*c) *c++ = 0;
+            if ((k = strchr(c, '\t'))) {        /* "number<TAB>super job id<TAB>comment" */
+                *k = 0;
+                if (*c) snprintf(j.superid, sizeof j.superid, "%s", c);
+                c = k + 1;
+            }
             c += strspn(c, "\t ");
             fprintf(fl, "%s\t%s\n", l, c);
             fprintf(fr, "%s\t%s\t\t\t\t\t\t%s-%d\n", l, c, j.id, ++i);
@@ -297,7 +302,7 @@ int fax4winCreateJob(JobParameter *p, jobcb cb, weekcb wcb, errcb e)
     j.prio = p->Priority; j.bl = p->UseBlackList; j.pbl = p->UsePersonalBlackList;
     snprintf(j.comment, sizeof j.comment, "%s", nc_cstr(p->cComment));
     snprintf(j.billing, sizeof j.billing, "%s", nc_cstr(p->cBillingCode));
-    snprintf(j.superid, sizeof j.superid, "%s", nc_cstr(p->cSuperJobId));
+    if (p->cSuperJobId) snprintf(j.superid, sizeof j.superid, "%s", nc_cstr(p->cSuperJobId));
     snprintf(j.csid, sizeof j.csid, "%s", (k = nc_get_setting(nc_profile(), "CSID", "", 0)));
     free(k);
     rep_pass(&j, 0);
